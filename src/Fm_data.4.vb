@@ -3,8 +3,6 @@ Imports System.ComponentModel
 Partial Public Class Fm_data
     Inherits System.Windows.Forms.Form
 
-    Private KFun As KFUN
-
     '遗漏
 
     '走势:位遗漏

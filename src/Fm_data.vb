@@ -266,7 +266,7 @@ Partial Public Class Fm_data
 
 #Region "变量申明..."
 
-  Dim KFunObj As New KFUN
+  Dim KFun As New KFUN
   Dim KJHSDAKW As Integer = 0
   Dim KW As Integer = 10000
   Dim HTB As New DataTable("HTB")

@@ -15,7 +15,7 @@ Public Class Fm_start
 
         If Not My.Computer.FileSystem.FileExists(p2) Then
             TimerA.Stop()
-            MsgBox("程序的相关文件已损坏或不存在!" & vbCrLf & "请重新安装程序后再试,或与作者联系!", 16, "抱歉...") : Application.Exit()
+            MsgBox("程序的相关文件已损坏或不存在!" & vbCrLf & "请重新安装程序后再试,或与作者联系!", 16, "抱歉...") : Application.Exit() : Exit Sub
         End If
 
         TbDltTableAdapter.Fill(TalraniaDataSet.TbDlt)
@@ -42,7 +42,7 @@ Public Class Fm_start
         Fm_main.Text = "大亨大乐透高级算号器" & Space(1) & "v" & Softversion
 
         Dim pName As String = "kdlt"               '软件名称  注:存到注册表中
-        Dim Upurl As String = "http://203.0.113.10:8011/softupdate/sfvsion.htm"   '通过记事本获取最新版本号
+        Dim Upurl As String = My.Settings.UpdateUrl & "sfvsion.htm"   '通过记事本获取最新版本号
         Dim strPatternA As String = pName & "\s{1}.{2,}" 'GET_WEB上 软件最新版本号
         Dim strPatternB As String = "[<].{2,}"           'Replace_Pattern     
         Dim strTextB, strTextA As String
@@ -92,9 +92,9 @@ Public Class Fm_start
         Dim regA = ""
         Dim regB = fm_zhregs.T_rg1.Text
         Dim reg = "kdlt"
-        Dim Upurl As String = "http://203.0.113.10:8011/softupdate/regblack.htm"  'ASMF_注册_更新地址
+        Dim Upurl As String = My.Settings.UpdateUrl & "regblack.htm"  'ASMF_注册_更新地址
         Dim pA As String = "software\microsoft\windows\CurrentVersion\" & reg & "\version"
-        Dim pB As String = "hkey_local_machine\software\microsoft\windows\CurrentVersion\" & reg & "\version"
+        Dim pB As String = "HKEY_LOCAL_MACHINE\software\microsoft\windows\CurrentVersion\" & reg & "\version"
         Dim regVal = ""
         Dim regPatternA As String = "\b\d{15,}[l]\d{2,}[<].{2,}"
         Dim regPatternB As String = "\b[k]\D{1,}\d{8,}[<].{2,}"
