@@ -129,6 +129,8 @@ Partial Class Fm_main
         '
         'Dgw_d
         '
+        Me.Dgw_d.AllowUserToAddRows = False
+        Me.Dgw_d.AllowUserToDeleteRows = False
         Me.Dgw_d.AllowUserToResizeRows = False
         Me.Dgw_d.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill
         Me.Dgw_d.BackgroundColor = System.Drawing.Color.White
