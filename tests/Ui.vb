@@ -14,7 +14,7 @@ Public Module Ui
     Public Answer As DialogResult = DialogResult.OK
     Public ExitCalls As Integer
 
-    ''' <summary>The copy of talrania.mdb beside the running executable, where Fm_start looks for it.</summary>
+    ''' <summary>talrania.mdb beside the running executable, where Fm_start looks for it.</summary>
     Public ReadOnly Property DataFile As String
         Get
             Return Path.Combine(Application.StartupPath, "talrania.mdb")
@@ -23,8 +23,16 @@ Public Module Ui
 
     Private Sub Start()
         If host IsNot Nothing Then Return
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "talrania.mdb"), DataFile, True)
-        AppDomain.CurrentDomain.SetData("DataDirectory", Application.StartupPath)
+        Dim shipped = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "talrania.mdb")
+        Try
+            If Not File.Exists(DataFile) Then File.Copy(shipped, DataFile)
+        Catch ex As IOException
+        End Try
+        ' The draws are read and saved in a fresh copy of this run's own.
+        Dim dataDir = Path.Combine(Path.GetTempPath(), "talrania-tests-" & Process.GetCurrentProcess().Id)
+        Directory.CreateDirectory(dataDir)
+        File.Copy(shipped, Path.Combine(dataDir, "talrania.mdb"), True)
+        AppDomain.CurrentDomain.SetData("DataDirectory", dataDir)
         Dim ready As New ManualResetEvent(False)
         Dim t As New Thread(Sub()
                                 host = New Form()
