@@ -47,8 +47,11 @@ Public Module Draws
         Return cells
     End Function
 
-    ''' <summary>Closes Fm_data, so the next test gets a new one.</summary>
+    ''' <summary>Closes Fm_data, so the next test gets a new one, and puts the data file's draws back.</summary>
     Public Sub CloseData()
-        Ui.Run(Sub() Forms.Fm_data = Nothing)
+        Ui.Run(Sub()
+                   Forms.Fm_data = Nothing
+                   Forms.Fm_start.TbDltTableAdapter.Fill(Forms.Fm_start.TalraniaDataSet.TbDlt)
+               End Sub)
     End Sub
 End Module

@@ -35,12 +35,13 @@ Public Module Ui
         AppDomain.CurrentDomain.SetData("DataDirectory", dataDir)
         Dim ready As New ManualResetEvent(False)
         Dim t As New Thread(Sub()
-                                host = New Form()
-                                Dim h = host.Handle
+                                ' Shown, off the screen, so that Application.Exit asks it first and it can refuse.
+                                host = New Form() With {.ShowInTaskbar = False, .StartPosition = FormStartPosition.Manual, .Location = New Point(-2000, -2000), .Size = New Size(10, 10)}
                                 AddHandler host.FormClosing, Sub(s, e)
                                                                  ExitCalls += 1
                                                                  e.Cancel = True
                                                              End Sub
+                                host.Show()
                                 Dim closer As New System.Windows.Forms.Timer With {.Interval = 100}
                                 AddHandler closer.Tick, AddressOf CloseBoxes
                                 closer.Start()
@@ -87,6 +88,9 @@ Public Module Ui
 
     ''' <summary>Starts the program as My.Application does and waits for the main window.</summary>
     Public Sub StartProgram()
+        Dim shown = False
+        Run(Sub() shown = Forms.Fm_main.Visible)
+        If shown Then Return
         Run(Sub() Forms.Fm_start.Show())
         Run(Sub() Forms.Fm_start.tmsA = 100)
         Pump(500)
