@@ -275,12 +275,11 @@ Partial Public Class Fm_data
                     i_s_z(k3) = 1
                 Next
                 For k1 = 0 To 9
-                    ' Unlike the back-zone method, the maximum is updated for every digit on every
-                    ' row, before any drawn digit is marked.
-                    If d_q(k1) >= k_y_num(k1) Then
-                        k_y_num(k1) = d_q(k1)
-                    End If
                     If i_s_z(k1) = 1 Then
+                        ' As in the back-number view, the maximum takes the gap this hit closes.
+                        If d_q(k1) >= k_y_num(k1) Then
+                            k_y_num(k1) = d_q(k1)
+                        End If
                         wz_max = wz_max + 1
                         d_q(k1) = KW
                         s_wz = s_wz + k1.ToString
@@ -340,7 +339,7 @@ Partial Public Class Fm_data
         Dgw_v.Rows.Add("开奖期", "【点击可模拟】")
         Dgw_v.Rows.Add() '间隔
         For i = 5 To Dgw_v.ColumnCount - 1
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Value = (i - 4).ToString
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Value = (i - 5).ToString
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Style.ForeColor = Color.Black
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Style.BackColor = Color.Gainsboro
         Next

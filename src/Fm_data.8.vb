@@ -417,7 +417,7 @@ Partial Public Class Fm_data
         Next
         For m As Integer = 8 To 12
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(m).Style.ForeColor = Color.Red
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(m + 11).Style.ForeColor = Color.Red
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(m + 10).Style.ForeColor = Color.Red
         Next
         For m As Integer = 3 To Dgw_v.ColumnCount - 1 Step 5
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(m).Value = "金"

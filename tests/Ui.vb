@@ -58,7 +58,7 @@ Public Module Ui
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If f.GetType().Name <> "MessageBoxForm" OrElse Not f.Visible Then Continue For
             Captions.Add(f.Text)
-            Dim answers = f.Controls.OfType(Of Button)().Where(Function(b) b.DialogResult = Answer).ToList()
+            Dim answers = f.Controls.OfType(Of Button)().Where(Function(b) b.Text.Replace("&", "") = Answer.ToString()).ToList()
             If answers.Count > 0 Then answers(0).PerformClick() Else f.Close()
         Next
     End Sub
