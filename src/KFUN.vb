@@ -258,7 +258,7 @@ Public Class KFUN
         For i = 1 To ks.Length Step 3
             If Val(Mid(ks, i, 2)) <= 10 Then dm(Val(Mid(ks, i, 2))) = 2
         Next
-        For i = 0 To dm.Length - 1
+        For i = 1 To dm.Length - 1
             If dm(i) = 1 Then n += 1
         Next
         cq = s - n
@@ -279,8 +279,9 @@ Public Class KFUN
         Return Trim(qjh_pdat)
     End Function
     ''' <summary>
-    ''' Same top-up, over the pool 11..25 in the listed order. Here the markers are 1 and 2, which
-    ''' cannot clash because every pool value exceeds 2, so &gt; 2 means untouched.
+    ''' Same top-up, over the pool 11..25 in the listed order. Here the markers are 1 and 2. Every
+    ''' pool value exceeds 2, so &gt; 2 means untouched, and ks tokens 1 and 2, which would match a
+    ''' marker, are skipped.
     ''' </summary>
     Public Function F_SDKr_zhong(ByVal str As String, ByVal ks As String, ByVal s As Integer, ByVal y As Integer)
         Dim i As Integer, dm As Integer = 0, cq As Integer = 0, cz As Integer = 0, cdat(14) As Integer, qjh_pdat As String = ""
@@ -296,7 +297,7 @@ Public Class KFUN
         For i = 1 To ks.Length Step 3
             Dim n As Integer = Val(Mid(ks, i, 2))
             For m = 0 To cdat.Length - 1
-                If n = cdat(m) Then cdat(m) = 2
+                If n = cdat(m) And n > 2 Then cdat(m) = 2
             Next
         Next
         For i = 0 To cdat.Length - 1
@@ -336,7 +337,7 @@ Public Class KFUN
         For i = 1 To ks.Length Step 3
             Dim n As Integer = Val(Mid(ks, i, 2))
             For m = 0 To cdat.Length - 1
-                If n = cdat(m) Then cdat(m) = 2
+                If n = cdat(m) And n > 2 Then cdat(m) = 2
             Next
         Next
         For i = 0 To cdat.Length - 1
@@ -439,14 +440,14 @@ Public Class KFUN
     End Function
     ''' <summary>
     ''' For each number of tstr, finds the distance to the nearest number of ystr, then returns the
-    ''' largest. For example, tstr "05 20" against ystr "04 18" gives 1 and 2, so 2. scnum is sized
-    ''' by ystr but indexed by tstr, so tstr must not hold more numbers than ystr.
+    ''' largest. For example, tstr "05 20" against ystr "04 18" gives 1 and 2, so 2. An empty ystr
+    ''' leaves every distance at 100, the starting bound, and an empty tstr returns -1.
     ''' </summary>
     Public Function F_slant(ByVal tstr As String, ByVal ystr As String, ByVal kd As Integer)
         Dim i As Integer, j As Integer, n As Integer, n2 As Integer, gs1 As Integer = 1, dat As Integer = 0, n_dat As Integer = 0, scnum() As Integer, num As Integer = -1
         If kd = 1 Then gs1 = 3 : dat = 2
         If kd = 2 Then gs1 = 1 : dat = 1
-        For i = 1 To ystr.Length Step gs1
+        For i = 1 To tstr.Length Step gs1
             n_dat += 1
         Next
         ReDim scnum(n_dat - 1)
@@ -876,7 +877,7 @@ Public Class KFUN
     End Function
     ''' <summary>
     ''' AC value for five numbers, plus slant against strlst, plus scatter, banded at 20, 33, 48 and
-    ''' 57. F_slant needs strw to hold no more numbers than strlst.
+    ''' 57.
     ''' </summary>
     Public Function F_Acss(ByVal strw As String, ByVal strlst As String)
         Dim j As Integer = 0, nm As Integer = 0

@@ -11,10 +11,10 @@ Public Class FrontStatsATests
     <Fact>
     Public Sub Front_statistics_match_the_hand_counts()
         Try
-            ' 01 07 12 23 35: AC 9 - 4 = 5, span 34, scatter 12, no previous row -1, sum 78, tails
+            ' 01 07 12 23 35: AC 9 - 4 = 5, span 34, scatter 12, no previous row 100, sum 78, tails
             ' 18, odd 66, even 12, primes (1 counts) 31, composite 47, from 18 up 58, small 20.
             Dim v = Draws.View(1, 0, "常规")
-            Assert.Equal("01 07 12 23 35,5,34,12,-1,78,18,66,12,31,47,58,20,5,0,0,12,5,30,3,3,3", R(v, "2021001", 22))
+            Assert.Equal("01 07 12 23 35,5,34,12,100,78,18,66,12,31,47,58,20,5,0,0,12,5,30,3,3,3", R(v, "2021001", 22))
             ' 05 11 12 28 33 against 03 07 15 22 30: slant 4; one run 11 12, so 1 and 1; gaps 1..16.
             Assert.Equal("05 11 12 28 33,6,28,6,4,89,19,49,40,16,73,61,28,5,1,1,16,1,24,3,3,3", R(v, "2021003", 22))
             Assert.Equal("AC值", v(11)(2))
