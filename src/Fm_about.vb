@@ -22,16 +22,16 @@ Public Class Fm_about
 
     Private Sub Link_email_LinkClicked_1(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles Link_email.LinkClicked
         Dim mail As String = "mailto:support@lotterysoft.example" '不要漏了mailto:
-        System.Diagnostics.Process.Start(mail)
+        System.Diagnostics.Process.Start("xdg-open", mail)
     End Sub
 
     Private Sub Link_web_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles Link_web.LinkClicked
         Dim web As String = "http://www.lotterysoft.example"
-        System.Diagnostics.Process.Start(web)
+        System.Diagnostics.Process.Start("xdg-open", web)
     End Sub
 
     Private Sub Link_taobao_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles Link_taobao.LinkClicked
         Dim taobao As String = "http://shop.lotterysoft.example/"
-        System.Diagnostics.Process.Start(taobao)
+        System.Diagnostics.Process.Start("xdg-open", taobao)
     End Sub
 End Class

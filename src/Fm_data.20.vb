@@ -277,7 +277,7 @@ Partial Public Class Fm_data
                     ' rows carry just the marker.
                     If N1 < (start_no - 2) Then
                         Dgw_v.Rows.Add(Q, r)
-                        For N = 1 To z33.Length - 2 Step 2
+                        For N = 1 To z33.Length - 1 Step 2
                             X = (N + 1) / 2 - 1
                             If z33(N) = "×" Then
                                 If Z(X) >= B1(X) Then B1(X) = Z(X)

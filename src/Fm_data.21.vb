@@ -316,7 +316,7 @@ Partial Public Class Fm_data
                 Dim wh_i As Integer
                 ' This rule runs the other way. It is √ when any listed tail digit appears in the
                 ' draw, and × when none does.
-                For k = 1 To TF_r(10).Length
+                For k = 1 To TF_r(9).Length
                     wh_i = Val(Mid(TF_r(9), k, 1))              '匹配出号尾
                     If n2_t(wh_i) = 1 Then
                         I = 1 : Exit For
