@@ -19,7 +19,9 @@ Public Class fm_zhregs
         ' Placed 330 left of the form's right edge, e.g. Right 800 gives X 470.
         Position.X = Me.Right - 330
         Position.Y = Me.Top + 30
-        Help.ShowPopup(Me, "以下途径均可完成注册:" + Chr(13) + Chr(10) + _
+        ' Help.ShowPopup does nothing under Mono, so the same text shows as a tip at that point.
+        Dim tip As New ToolTip
+        tip.Show("以下途径均可完成注册:" + Chr(13) + Chr(10) + _
                 "   1.工、农行(含网银)" + Chr(13) + Chr(10) + _
                 "   2.示例淘宝店" + Chr(13) + Chr(10) + _
                 "   3.财富通" + Chr(13) + Chr(10) + _
@@ -29,7 +31,7 @@ Public Class fm_zhregs
                 "账号及注册流程可查阅:" + Chr(13) + Chr(10) + _
                 "   a.官网 www.lottery-tool.example" + Chr(13) + Chr(10) + _
                 "   b.程序帮助文档" + Chr(13) + Chr(10) _
-                , Position)
+                , Me, PointToClient(Position), 10000)
     End Sub
 
     ''注册时,继续试用
