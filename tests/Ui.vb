@@ -33,6 +33,7 @@ Public Module Ui
         Directory.CreateDirectory(dataDir)
         File.Copy(shipped, Path.Combine(dataDir, "talrania.mdb"), True)
         AppDomain.CurrentDomain.SetData("DataDirectory", dataDir)
+        AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() Directory.Delete(dataDir, True)
         Dim ready As New ManualResetEvent(False)
         Dim t As New Thread(Sub()
                                 ' Shown, off the screen, so that Application.Exit asks it first and it can refuse.
