@@ -88,6 +88,8 @@ Partial Public Class Fm_data
         ' Drops the first three characters of the status text so the rest can be matched with a
         ' view name.
         Dim AL As String = Mid(lb_wn_data.Text, 4, lb_wn_data.Text.Length)
+        ' 后区形态 ends with only its 开奖期 row and the numbered row, two rows lower than a miss view.
+        Dim xt As Integer = If(AL = "后区形态", 2, 0)
         Dim List_a() As String = {"前区开奖", "号遗漏", "尾遗漏", "常规个数", "和值分组", "号码分段", "散度", "偏度", "跨度", "AC值", "边距", "间距", "间距合", "边距合", _
                                   "尾位积合", "开奖合", "1/5位合", "前3位合", "中3位合", "后3位合", "2/4位差", "向心指数", "对称指数", "聚合指数", "同位波动指数", "综合复杂指数", _
                                   "后区开奖", "后号遗漏", "后尾遗漏", "定位开奖", "定位遗漏", "和值", "合值", "尾差", "后区跨度", "后区边距", "后区形态", "五行", "后区五行"}
@@ -111,7 +113,7 @@ Partial Public Class Fm_data
                         Exit For
                     End If
                 Else
-                    If Dgw_v.Rows(Dgw_v.RowCount - 3).Cells(i).Style.BackColor = Color.Gainsboro Then
+                    If Dgw_v.Rows(Dgw_v.RowCount - 3 + xt).Cells(i).Style.BackColor = Color.Gainsboro Then
                         col_i = i
                         Exit For
                     End If
@@ -121,9 +123,9 @@ Partial Public Class Fm_data
 
         If Dgw_v.RowCount >= 2 Then
             If ti > 0 Then
-                ' The click toggles ● in the 开奖期 row, three rows from the end here and four in
-                ' miss views. Clearing Selected lets the next click on the same cell toggle it
-                ' back.
+                ' The click toggles ● in the 开奖期 row, three rows from the end here, four in
+                ' miss views and two in 后区形态. Clearing Selected lets the next click on the same
+                ' cell toggle it back.
                 If AL = "前区开奖" Or AL = "后区开奖" Or AL = "定位开奖" Then
                     For i = col_i To Dgw_v.ColumnCount - 1
                         If Dgw_v.Rows(Dgw_v.RowCount - 3).Cells(i).Selected = True Then
@@ -139,14 +141,14 @@ Partial Public Class Fm_data
                     Next
                 Else
                     For i = col_i To Dgw_v.ColumnCount - 1
-                        If Dgw_v.Rows(Dgw_v.RowCount - 4).Cells(i).Selected = True Then
-                            If Dgw_v.Rows(Dgw_v.RowCount - 4).Cells(i).Value = Nothing Then
-                                Dgw_v.Rows(Dgw_v.RowCount - 4).Cells(i).Value = "●"
-                                Dgw_v.Rows(Dgw_v.RowCount - 4).Cells(i).Style.ForeColor = Color.Magenta
-                                Dgw_v.Rows(Dgw_v.RowCount - 4).Cells(i).Selected = False
+                        If Dgw_v.Rows(Dgw_v.RowCount - 4 + xt).Cells(i).Selected = True Then
+                            If Dgw_v.Rows(Dgw_v.RowCount - 4 + xt).Cells(i).Value = Nothing Then
+                                Dgw_v.Rows(Dgw_v.RowCount - 4 + xt).Cells(i).Value = "●"
+                                Dgw_v.Rows(Dgw_v.RowCount - 4 + xt).Cells(i).Style.ForeColor = Color.Magenta
+                                Dgw_v.Rows(Dgw_v.RowCount - 4 + xt).Cells(i).Selected = False
                             Else
-                                Dgw_v.Rows(Dgw_v.RowCount - 4).Cells(i).Value = Nothing
-                                Dgw_v.Rows(Dgw_v.RowCount - 4).Cells(i).Selected = False
+                                Dgw_v.Rows(Dgw_v.RowCount - 4 + xt).Cells(i).Value = Nothing
+                                Dgw_v.Rows(Dgw_v.RowCount - 4 + xt).Cells(i).Selected = False
                             End If
                         End If
                     Next
