@@ -29,13 +29,13 @@ Public Module Draws
     End Sub
 
     ''' <summary>
-    ''' Opens Fm_data on the sample draws with the given period ("50", "全部", ...) and selects the
+    ''' Opens Fm_data on the sample draws (or the given rows) with the given period ("50", "全部", ...) and selects the
     ''' view named text under the tree node TVW.Nodes(group).Nodes(part); returns Dgw_v's cells as
     ''' text, row by row.
     ''' </summary>
-    Public Function View(ByVal group As Integer, ByVal part As Integer, ByVal text As String, Optional ByVal period As String = "50") As String()()
+    Public Function View(ByVal group As Integer, ByVal part As Integer, ByVal text As String, Optional ByVal period As String = "50", Optional ByVal rows() As String = Nothing) As String()()
         Dim cells As String()() = Nothing
-        Load(Sample)
+        Load(If(rows, Sample))
         Ui.Run(Sub()
                    Dim f = Forms.Fm_data
                    f.Show()

@@ -48,15 +48,8 @@ Public Class PredictionsTests
         ' With 29 in place of 35 the first draw has tail 9, the last of the predicted tails 489.
         Dim rows = Draws.Sample.ToArray()
         rows(0) = "2021001|01 07 12 23 29|02 11"
-        Draws.Load(rows)
         Try
-            Ui.Run(Sub()
-                       Dim f = Forms.Fm_data
-                       f.Show()
-                       f.Cmb_d_q.Text = "50"
-                       f.TVW.SelectedNode = f.TVW.Nodes(2).Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "前区预测容错")
-                       Assert.Equal("√", f.Dgw_v.Rows(0).Cells(11).Value)
-                   End Sub)
+            Assert.Equal("√", Draws.View(2, 0, "前区预测容错", "50", rows)(0)(11))
         Finally
             Draws.CloseData()
         End Try
