@@ -61,15 +61,10 @@ Namespace talraniaDataSetTableAdapters
             Return cmd
         End Function
 
-        Public Property Connection As SqliteConnection
+        Public ReadOnly Property Connection As SqliteConnection
             Get
                 Return _adapter.SelectCommand.Connection
             End Get
-            Set(ByVal value As SqliteConnection)
-                For Each cmd As SqliteCommand In New SqliteCommand() {_adapter.SelectCommand, _adapter.InsertCommand, _adapter.UpdateCommand, _adapter.DeleteCommand}
-                    cmd.Connection = value
-                Next
-            End Set
         End Property
 
         Public Function Fill(ByVal dataTable As talraniaDataSet.TbDltDataTable) As Integer
