@@ -90,6 +90,8 @@ Partial Public Class Fm_data
         Dim AL As String = Mid(lb_wn_data.Text, 4, lb_wn_data.Text.Length)
         ' 后区形态 ends with only its 开奖期 row and the numbered row, two rows lower than a miss view.
         Dim xt As Integer = If(AL = "后区形态", 2, 0)
+        ' Mono raises CellClick before it selects the clicked cell, so the clicked cell is selected here.
+        If e.RowIndex >= 0 And e.ColumnIndex >= 0 Then Dgw_v.CurrentCell = Dgw_v.Rows(e.RowIndex).Cells(e.ColumnIndex)
         Dim List_a() As String = {"前区开奖", "号遗漏", "尾遗漏", "常规个数", "和值分组", "号码分段", "散度", "偏度", "跨度", "AC值", "边距", "间距", "间距合", "边距合", _
                                   "尾位积合", "开奖合", "1/5位合", "前3位合", "中3位合", "后3位合", "2/4位差", "向心指数", "对称指数", "聚合指数", "同位波动指数", "综合复杂指数", _
                                   "后区开奖", "后号遗漏", "后尾遗漏", "定位开奖", "定位遗漏", "和值", "合值", "尾差", "后区跨度", "后区边距", "后区形态", "五行", "后区五行"}

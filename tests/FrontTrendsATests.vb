@@ -85,7 +85,9 @@ Public Class FrontTrendsATests
 
     <Fact>
     Public Sub Clicking_the_draw_row_toggles_a_mark()
-        Dim click = GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim down = GetType(DataGridView).GetMethod("OnMouseDown", flags)
+        Dim up = GetType(DataGridView).GetMethod("OnMouseUp", flags)
         Try
             ' The 开奖期 row is three rows from the end in a draw view, four in a miss view and two
             ' in 后区形态.
@@ -94,13 +96,26 @@ Public Class FrontTrendsATests
                 Ui.Run(Sub()
                            Dim g = Forms.Fm_data.Dgw_v
                            Dim row = g.RowCount - back
+                           Dim click = Sub(r As Integer, c As Integer)
+                                           Dim box = If(r < 0, g.GetColumnDisplayRectangle(c, True), g.GetCellDisplayRectangle(c, r, True))
+                                           Dim args As New MouseEventArgs(MouseButtons.Left, 1, box.X + box.Width \ 2, box.Y + box.Height \ 2, 0)
+                                           If r < 0 Then args = New MouseEventArgs(MouseButtons.Left, 1, args.X, g.ColumnHeadersHeight \ 2, 0)
+                                           down.Invoke(g, New Object() {args})
+                                           up.Invoke(g, New Object() {args})
+                                       End Sub
+                           Dim marks = Function() String.Concat(g.Rows(row).Cells.Cast(Of DataGridViewCell)().Skip(3).Select(Function(x) If(x.Value, "-").ToString()))
                            Assert.Equal("开奖期", g.Rows(row).Cells(0).Value.ToString())
-                           For Each expected In {"●", ""}
-                               g.ClearSelection()
-                               g.Rows(row).Cells(9).Selected = True
-                               click.Invoke(g, New Object() {New DataGridViewCellEventArgs(9, row)})
-                               Assert.Equal(expected, If(g.Rows(row).Cells(9).Value, "").ToString())
-                           Next
+                           Dim before = marks()
+                           Dim marked = Function(cols() As Integer) String.Concat(before.Select(Function(ch, i) If(cols.Contains(i + 3), "●"c, ch)))
+                           click(row, 9)
+                           Assert.Equal(marked({9}), marks())
+                           Assert.Equal(Color.Magenta, g.Rows(row).Cells(9).Style.ForeColor)
+                           click(row, 12)
+                           click(-1, 10)
+                           click(row - 1, 11)
+                           Assert.Equal(marked({9, 12}), marks())
+                           click(row, 9)
+                           Assert.Equal(marked({12}), marks())
                        End Sub)
             Next
         Finally

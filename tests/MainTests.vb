@@ -56,4 +56,27 @@ Public Class MainTests
                    Forms.Fm_award = Nothing : Forms.Fm_fasthq = Nothing : Forms.Fm_about = Nothing : Forms.fm_zhregs = Nothing : Forms.Fm_data = Nothing
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub Data_window_opens_on_a_later_draw_row()
+        Ui.StartProgram()
+        Try
+            Ui.Run(Sub()
+                       Dim m = Forms.Fm_main
+                       m.Dgw_d.CurrentCell = m.Dgw_d.Rows(80).Cells(0)
+                       m.Tools_data.PerformClick()
+                       Dim f = Forms.Fm_data
+                       Assert.Equal(3, f.TVW.Nodes.Count)
+                       Assert.Equal({"2020051", "2020100", "开奖期"}, {f.Dgw_v.Rows(0).Cells(0).Value, f.Dgw_v.Rows(49).Cells(0).Value, f.Dgw_v.Rows(50).Cells(0).Value})
+                       f.TVW.SelectedNode = f.TVW.Nodes(0).Nodes(0).Nodes(1)
+                       m.Dgw_d.CurrentCell = m.Dgw_d.Rows(102).Cells(0)
+                       f.Cmb_d_q.Text = "100"
+                       Assert.Equal({"2020001", "开奖期"}, {f.Dgw_v.Rows(0).Cells(0).Value, f.Dgw_v.Rows(100).Cells(0).Value})
+                       Assert.Equal(102, m.Dgw_d.CurrentCell.RowIndex)
+                   End Sub)
+        Finally
+            Ui.Run(Sub() Forms.Fm_start.TbDltBindingSource.Position = 0)
+            Draws.CloseData()
+        End Try
+    End Sub
 End Class
