@@ -130,8 +130,8 @@ Public Class Fm_main
     End Sub
 
     Private Sub Tools_data_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Tools_data.Click
-        ' Mono scrolls a bound grid to the binding's current row and throws when the grid cannot show
-        ' one whole row, so the data window's hidden draw grid, which shares this window's binding, is made tall enough.
+        ' Mono scrolls a bound grid to the binding's current row and throws when the grid cannot show one
+        ' whole row: the data window's hidden draw grid shares this window's binding, so it is made tall enough.
         Fm_data.Dgw_d.Height = 80
         Fm_data.Show()
     End Sub
