@@ -98,8 +98,8 @@ Public Class FrontTrendsATests
                            Dim row = g.RowCount - back
                            Dim click = Sub(r As Integer, c As Integer)
                                            Dim box = If(r < 0, g.GetColumnDisplayRectangle(c, True), g.GetCellDisplayRectangle(c, r, True))
-                                           Dim args As New MouseEventArgs(MouseButtons.Left, 1, box.X + box.Width \ 2, box.Y + box.Height \ 2, 0)
-                                           If r < 0 Then args = New MouseEventArgs(MouseButtons.Left, 1, args.X, g.ColumnHeadersHeight \ 2, 0)
+                                           Dim y = If(r < 0, g.ColumnHeadersHeight \ 2, box.Y + box.Height \ 2)
+                                           Dim args As New MouseEventArgs(MouseButtons.Left, 1, box.X + box.Width \ 2, y, 0)
                                            down.Invoke(g, New Object() {args})
                                            up.Invoke(g, New Object() {args})
                                        End Sub
