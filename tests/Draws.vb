@@ -42,9 +42,14 @@ Public Module Draws
                    f.Cmb_d_q.Text = period
                    Dim node = f.TVW.Nodes(group).Nodes(part).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = text)
                    f.TVW.SelectedNode = node
-                   cells = f.Dgw_v.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) If(c.Value, "").ToString()).ToArray()).ToArray()
+                   cells = Grid()
                End Sub)
         Return cells
+    End Function
+
+    ''' <summary>Fm_data's Dgw_v cells as text, row by row; run it on the UI thread.</summary>
+    Public Function Grid() As String()()
+        Return Forms.Fm_data.Dgw_v.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) If(c.Value, "").ToString()).ToArray()).ToArray()
     End Function
 
     ''' <summary>Closes Fm_data, so the next test gets a new one, and puts the data file's draws back.</summary>

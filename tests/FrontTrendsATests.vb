@@ -3,10 +3,6 @@
 ''' of the 开奖期 row.
 ''' </summary>
 Public Class FrontTrendsATests
-    Private Shared Function Grid() As String()()
-        Return Forms.Fm_data.Dgw_v.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) If(c.Value, "").ToString()).ToArray()).ToArray()
-    End Function
-
     <Fact>
     Public Sub Views_show_the_hand_computed_rows_and_footers()
         Try
@@ -70,11 +66,11 @@ Public Class FrontTrendsATests
                        f.Show()
                        f.TVW.SelectedNode = f.TVW.Nodes(0).Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "前区开奖")
                        f.Cmb_d_q.Text = "全部"
-                       Dim v = Grid()
+                       Dim v = Draws.Grid()
                        Assert.Equal(63, v.Length)
                        Assert.Equal({"2021001", "2021060", "60", "18"}, {v(0)(0), v(59)(0), v(61)(1), v(62)(8)})
                        f.Cmb_d_q.Text = "50"
-                       v = Grid()
+                       v = Draws.Grid()
                        Assert.Equal(53, v.Length)
                        Assert.Equal({"2021011", "2021060", "50", "15"}, {v(0)(0), v(49)(0), v(51)(1), v(52)(8)})
                    End Sub)
