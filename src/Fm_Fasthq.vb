@@ -143,11 +143,11 @@ Public Class Fm_fasthq
                 Next
             Next
 
-            ' Combinations are capped before any work starts. For example, 100,000 rows × 15 pairs
-            ' (6 balls) = 1,500,000 is rejected.
-            If Fm_main.TmpTB.Rows.Count * ball_hou2.Length > 1000000 Then
+            ' Full-mode combinations are capped before any work starts. For example, 100,000 rows ×
+            ' 15 pairs (6 balls) = 1,500,000 is rejected. Rotation keeps the row count.
+            If Rad_all.Checked And Fm_main.TmpTB.Rows.Count * ball_hou2.Length > 1000000 Then
                 kfunc.S_MsgA("合并后的注数超过一百万注，" + vbCrLf + "合并很耗费时间且对购彩已无实际意义！" + vbCrLf + vbCrLf + "请减少前区注数或后区球再试！")
-                Fm_main.Bar1.Visible = True
+                Fm_main.Bar1.Visible = False
                 Fm_main.Bar1.Value = 0
                 Exit Sub
             End If
@@ -179,7 +179,7 @@ Public Class Fm_fasthq
             ' to already carry back-zone balls.
             If Fm_main.dgw.Rows(0).Cells(1).Value.ToString.Length > 14 Then '检测后区投注结果中是否存在后区号码
                 Dim r As MsgBoxResult
-                r = MsgBox("提醒:" + vbCrLf + vbCrLf + "   投注结果中已经存在后区号码!" + vbCrLf + vbCrLf + "　  ● 先清除后区球再合并,请点击‘确定’;" + vbCrLf + "　  ● 不想合并,请点击‘取消’!", MsgBoxStyle.OkCancel + vbQuestion + vbCritical, "谨慎操作...")
+                r = MsgBox("提醒:" + vbCrLf + vbCrLf + "   投注结果中已经存在后区号码!" + vbCrLf + vbCrLf + "　  ● 先清除后区球再合并,请点击‘确定’;" + vbCrLf + "　  ● 不想合并,请点击‘取消’!", MsgBoxStyle.OkCancel + vbQuestion, "谨慎操作...")
                 If r = MsgBoxResult.Ok Then
                     Fm_main.S_delhou()
                 Else

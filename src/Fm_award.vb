@@ -33,10 +33,11 @@ Public Class Fm_award
         Dim t_qnum As String
         Dim i As Integer
         t_qnum = Cmb_imp_qnum.Text
+        Tbx_red.Text = "?"
+        Tbx_blue.Text = "?"
         ' 过滤数据。
         For i = 0 To Fm_start.TalraniaDataSet.TbDlt.Rows.Count - 1
-            ' The first matching period wins. If no row matches, the result boxes keep their
-            ' previous text.
+            ' The first matching period wins. If no row matches, the result boxes show "?".
             If Fm_start.TalraniaDataSet.TbDlt.Rows.Item(i).Item(0).ToString = t_qnum Then
                 ' 给相关控件赋值数据！
                 If Fm_start.TalraniaDataSet.TbDlt.Rows.Item(i).Item(1).ToString <> Nothing Then
@@ -150,14 +151,14 @@ Public Class Fm_award
                 sb += 1
             End If
         Next
-        For wqn = 4 To 5
+        For wqn = 3 To 5
             If s3(wqn) > 0 Then
                 sz += 1
             End If
         Next
         '
         sall = sr + sb + sz
-        ' A zero sum adds a row of zeros ahead of any tier rows.
+        ' No prize tier at all adds one row of zeros.
         If sall = 0 Then
             Dgw_award.Rows.Add("-", "0", "0", "0", "0")
         End If

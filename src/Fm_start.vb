@@ -74,6 +74,7 @@ Public Class Fm_start
             repStream.Close()
 
         Catch ex As Exception
+            If repStream IsNot Nothing Then repStream.Close()
         End Try
 
         strTextA = Mid(strTextA, strTextA.IndexOf("v") + 2, strTextA.Length)

@@ -24,6 +24,11 @@ Public Class WindowsTests
                    Assert.Equal({"5 + 2,一等奖,1,500W[估],5000000", "4 + 1,五等奖,1,500,500", "3 + 0,八等奖,1,5,5", "0 + 2,八等奖,1,5,5", ",,,,",
                                  ",,,投注总额,10", ",,,中奖总额,5000510", ",,,利润总额,5000500", "其它:,,,,", ",中前区号,注数,,",
                                  ",中 5,1,,", ",中 4,1,,", ",中 3,1,,", ",中 2,0,,", ",中 1,0,,", ",中 0,2,,"}, rows)
+                   ' A renumbered issue leaves its old number without a draw.
+                   Forms.Fm_start.TalraniaDataSet.TbDlt.Rows(98)(0) = "2020902"
+                   a.Cmb_imp_qnum.Text = "2020099"
+                   Assert.Equal("?", a.Tbx_red.Text)
+                   Forms.Fm_start.TalraniaDataSet.TbDlt.RejectChanges()
                    a.Cmb_imp_qnum.Text = "2020102"
                    Assert.Equal("?", a.Tbx_red.Text)
                    a.Btn_yn_award.PerformClick()
@@ -58,6 +63,14 @@ Public Class WindowsTests
                    Assert.Equal("01 02 03 04 05 + 01 03", m.dgw.Rows(0).Cells(1).Value)
                    Assert.Equal("01 02 03 04 08 + 03 12", m.TmpTB.Rows(11)(0))
                    Assert.Contains("12", m.lb_wning.Text & m.TmpTB.Rows.Count)
+                   ' Rotation keeps the row count: 15,200 rows with 66 pairs are not capped.
+                   Tickets(Enumerable.Repeat("01 02 03 04 05", 15200).ToArray())
+                   h.Show()
+                   h.Rad_blue.Checked = True
+                   h.Btn_cln_alltzunum.PerformClick()
+                   h.Btn_touzu.PerformClick()
+                   Assert.Equal(2, Ui.Captions.Count)
+                   Assert.Equal("01 02 03 04 05 + 01 02", m.TmpTB.Rows(66)(0))
                    Forms.Fm_fasthq = Nothing
                End Sub)
     End Sub
