@@ -331,9 +331,9 @@ Partial Public Class Fm_data
         ' "【1】 10  20%". The vbCrLf pair puts the second line below the first.
         For i = 1 To 2
             If i = 1 Then
-                s_q = s_q + "【" & i & "】" + wz_len(i).ToString.PadLeft(3) + Format(wz_len(i) / i_h * 100, "0").PadLeft(4) + "%" + vbCrLf + vbCrLf
+                s_q = s_q + "【" & i & "】" + wz_len(i).ToString.PadLeft(3) + Format(wz_len(i) / Math.Max(i_h, 1) * 100, "0").PadLeft(4) + "%" + vbCrLf + vbCrLf
             Else
-                s_q = s_q + "【" & i & "】" + wz_len(i).ToString.PadLeft(3) + Format(wz_len(i) / i_h * 100, "0").PadLeft(4) + "%"
+                s_q = s_q + "【" & i & "】" + wz_len(i).ToString.PadLeft(3) + Format(wz_len(i) / Math.Max(i_h, 1) * 100, "0").PadLeft(4) + "%"
             End If
         Next
         Dgw_v.Rows.Add("开奖期", "【点击可模拟】")

@@ -232,7 +232,7 @@ Partial Public Class Fm_data
         For jc As Integer = 2 To 5
             ' One line per tail-group length from 2 to 5, with count and share. For tw1(3) = 12
             ' and ysqs = 50 the line reads "【3】 12  24%".
-            Hm &= "【" & jc & "】" & tw1(jc).ToString.PadLeft(3) & Format(tw1(jc) / ysqs * 100, "0").PadLeft(4) & "%" & vbCrLf
+            Hm &= "【" & jc & "】" & tw1(jc).ToString.PadLeft(3) & Format(tw1(jc) / Math.Max(ysqs, 1) * 100, "0").PadLeft(4) & "%" & vbCrLf
         Next
 
         Me.Dgw_v.Rows.Add("开奖期", "【点击可模拟】")
@@ -245,7 +245,7 @@ Partial Public Class Fm_data
         Next
 
         ' Column 2 shows the share of shown draws that matched the issue tail or its pair.
-        Me.Dgw_v.Rows.Add("统计期", ysqs, Format(G1 / ysqs * 100, "0").PadLeft(2) & "%", Hm, "次数→")
+        Me.Dgw_v.Rows.Add("统计期", ysqs, Format(G1 / Math.Max(ysqs, 1) * 100, "0").PadLeft(2) & "%", Hm, "次数→")
 
         Call S_setDgwData(Me.Dgw_v, 5, 0, Color.PaleGreen, Color.Black, tw2)
         ' The length breakdown in column 3 has four lines and needs the extra height.

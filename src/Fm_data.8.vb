@@ -164,7 +164,7 @@ Partial Public Class Fm_data
         For m = 3 To Dgw_v.ColumnCount - 1
             ' Shows the hit count, then its share of the shown rows. Example: c=12 and p=50 give
             ' "12    24%".
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(m).Value = c(m - 3) & Space(4) & Format(c(m - 3) / p * 100, "0").PadLeft(2) & "%"
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(m).Value = c(m - 3) & Space(4) & Format(c(m - 3) / Math.Max(p, 1) * 100, "0").PadLeft(2) & "%"
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(m).Style.BackColor = Color.PaleGreen
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(m).Style.ForeColor = Color.Black
         Next

@@ -562,7 +562,7 @@ kkk:
         For a = 3 To 6
             ' Each line lists a value, its hit count padded to 3 characters and its share of the
             ' shown draws padded to 4. With vejd(4)=20 and jgb=50 the line is "【4】 20  40%".
-            oldz = oldz & "【" & a & "】" & vejd(a).ToString.PadLeft(3) & Format(vejd(a) / jgb * 100, "0").PadLeft(4) & "%" & vbCrLf
+            oldz = oldz & "【" & a & "】" & vejd(a).ToString.PadLeft(3) & Format(vejd(a) / Math.Max(jgb, 1) * 100, "0").PadLeft(4) & "%" & vbCrLf
         Next
 
         Dgw_v.Rows.Add("开奖期", "【点击可模拟】")
