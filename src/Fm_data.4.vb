@@ -325,7 +325,7 @@ Partial Public Class Fm_data
             Me.Dgw_v.Columns(A + 12).DefaultCellStyle.ForeColor = Color.Red
         Next
         For A = 2 To Me.Dgw_v.Columns.Count - 1
-            Me.Dgw_v.Columns(A).DefaultCellStyle.ForeColor = Color.Gray
+            If Me.Dgw_v.Columns(A).DefaultCellStyle.ForeColor <> Color.Red Then Me.Dgw_v.Columns(A).DefaultCellStyle.ForeColor = Color.Gray
         Next
         For A = 0 To Me.Dgw_v.ColumnCount - 1
             Me.Dgw_v.Columns(A).SortMode = DataGridViewColumnSortMode.NotSortable
