@@ -174,13 +174,12 @@ Partial Public Class Fm_data
                 coutN_Y = 0
 
                 ' Counts how many of the two back numbers appear in the hot list (0 to 2). The
-                ' count indexes H_hit, and zero means "×".
+                ' count indexes H_hit for each drawn row that coutNN_Y counts, and zero means "×".
                 For s = 1 To lNN_tun.Length Step 3
                     For ii = 1 To str_YZ(8).Length Step 3
                         If Mid(lNN_tun, s, 2) = Mid(str_YZ(8), ii, 2) Then coutN_Y += 1
                     Next
                 Next
-                H_hit(coutN_Y) += 1
                 If coutN_Y = 0 Then str_YZ(9) = "×" Else str_YZ(9) = "√"
 
                 If Me.KJHSDAKW = 1 Then
@@ -211,7 +210,7 @@ Partial Public Class Fm_data
                     '-------------------------------------- ^
 
                     If Me.Dgw_d.Rows(i).Cells(1).Value.ToString <> Nothing Then
-                        coutNN_Y += 1
+                        coutNN_Y += 1 : H_hit(coutN_Y) += 1
                         For s = 3 To Me.Dgw_v.ColumnCount - 2 Step 1
                             Me.Dgw_v.Rows(Me.Dgw_v.RowCount - 1).Cells(s).Value = str_YZ(s - 3)
                         Next
@@ -246,7 +245,7 @@ Partial Public Class Fm_data
                         '-------------------------------------- ^
 
                         If Me.Dgw_d.Rows(i).Cells(1).Value.ToString <> Nothing Then
-                            coutNN_Y += 1
+                            coutNN_Y += 1 : H_hit(coutN_Y) += 1
                             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(Dgw_v.ColumnCount - 1).Value = coutN_Y
                             For s = 3 To Me.Dgw_v.ColumnCount - 2 Step 1
                                 Me.Dgw_v.Rows(Me.Dgw_v.RowCount - 1).Cells(s).Value = str_YZ(s - 3)
@@ -279,7 +278,7 @@ Partial Public Class Fm_data
                 If Me.Dgw_v.Rows(i).Cells(j).Value = "×" Then
                     Me.Dgw_v.Rows(i).Cells(j).Style.ForeColor = Color.Black
                     Me.Dgw_v.Rows(i).Cells(j).Style.BackColor = Color.LightGray
-                Else
+                ElseIf Me.Dgw_v.Rows(i).Cells(j).Value = "√" Then
                     y_HitTotal(j / 2 - 2) += 1
                 End If
             Next

@@ -63,9 +63,11 @@ Public Class PredictionsTests
         Assert.Equal("8,10,9,8,8", J(c(c.Length - 5), 4, 12, 2))
         Assert.Equal("4,0,7,4,3", J(c(c.Length - 1), 4, 12, 2))
 
-        ' 05 06 has neither number among the hot ones.
+        ' 05 06 has neither number among the hot ones. The rows that show only the marker add no
+        ' correct draw.
         c = V(1, "后区第6-10项")
         Assert.Equal("01 09 10 11 12,×,0", J(c(1), 11, 13))
+        Assert.Equal("8,6,7,8,6", J(c(c.Length - 5), 4, 12, 2))
         Assert.Equal("0,6,3,0,3", J(c(c.Length - 1), 4, 12, 2))
 
         ' 05 12: tail difference 3, prime pattern 10 and B 12 killed.
