@@ -77,7 +77,7 @@ Partial Public Class Fm_data
 
         For i = 0 To Dgw_d.RowCount - 1
             erow = erow + 1
-            k = 0 : n = 0	'求之间间隔记录
+            k = -1 : n = 0	'求之间间隔记录
             If i > 0 Then k = i - 1
             If Dgw_d.Rows(i).Cells(1).Value.ToString <> Nothing Then
                 lfs = lfs + 1                                                   '总期数
@@ -239,18 +239,18 @@ L2:                 If n > 0 Then
         For j = 0 To Dgw_v.ColumnCount - 1
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(j).Style.BackColor = System.Drawing.Color.PaleGreen
         Next '设置行背景色
-        ' Keeps the average and the win rate from dividing by zero when no draw was evaluated.
-        If lfc = 0 Then lfc = 1                                          '生成信息
-        Wc3 = ""
+        Wc3 = ""                                                        '生成信息
         For i = 0 To ArM.Length - 1
             If ArM(i) > 0 Then
                 Wc3 = Wc3 + ArMs(i) + CStr(ArM(i)) + " "
             End If
         Next
-        Dgw_v.Rows.Add("统计期:", lfc, "", "平均注数:" & Int(tmcnt / lfc), "最多注:" & CStr(maxcnt) & "  最少注:" & CStr(mincnt))
+        ' Math.Max keeps the average and the win rate from dividing by zero when no draw was
+        ' evaluated.
+        Dgw_v.Rows.Add("统计期:", lfc, "", "平均注数:" & Int(tmcnt / Math.Max(lfc, 1)), "最多注:" & CStr(maxcnt) & "  最少注:" & CStr(mincnt))
         Dgw_v.Rows.Add("当前:", "正确期数:", "", "", (lfc - vlfc).ToString.PadLeft(3))
         ' For example, lfc = 50 and vlfc = 12 give 38 correct draws and a win rate of 76%.
-        Dgw_v.Rows.Add("", "当前胜率:", "", "", Format((lfc - vlfc) / lfc * 100, "0").PadLeft(2) & "%")
+        Dgw_v.Rows.Add("", "当前胜率:", "", "", Format((lfc - vlfc) / Math.Max(lfc, 1) * 100, "0").PadLeft(2) & "%")
         Dgw_v.Rows.Add()
         Dgw_v.Rows.Add("", "最大连错:", "", "", mfred.ToString.PadLeft(3))
         Dgw_v.Rows.Add("", "最大连对:", "", "", nowfred.ToString.PadLeft(3))

@@ -75,12 +75,13 @@ Public Class PredictionsTests
         Assert.Equal("√,√,×,√,×,√,×,√,√,√,3", J(c(7), 3, 13))
         Assert.Equal("0】  3  30%", c(c.Length - 5)(13))
 
-        ' 66 pairs less 30 for 2021002; 03 04 sums to 7 as 01 06 did before it.
+        ' 66 pairs less 30 for 2021002; 03 04 sums to 7 as 01 06 did before it. 2021001 has no
+        ' earlier draw, so its own 02 11 is not history and it holds.
         c = V(1, "后区一键中奖")
         Assert.Equal("05 06,36,√", J(c(1), 2, 4))
         Assert.Equal("×", c(9)(4))
-        Assert.Equal("平均注数:38,最多注:46  最少注:34", J(c(11), 3, 4))
-        Assert.Equal("6", c(12)(4).Trim())
+        Assert.Equal("平均注数:38,最多注:47  最少注:34", J(c(11), 3, 4))
+        Assert.Equal("7", c(12)(4).Trim())
         Assert.Equal("3", c(16)(4).Trim())
     End Sub
 End Class
