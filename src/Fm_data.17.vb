@@ -370,7 +370,7 @@ Partial Public Class Fm_data
         num(10) = "09"
         num(11) = "11"
         num(12) = "03"
-        num(13) = "12"
+        num(13) = "18"
         num(14) = "34"
         num(15) = "17"
         num(16) = "33"

@@ -155,12 +155,10 @@ Partial Public Class Fm_data
         Next
 
         tmp = ""
-        ' jz_site(i + 5) reads jz_site(i + 3) in this same pass. For i = 0 and 1 that is the sum
-        ' in slot 3 or 4 before it is reduced; for i >= 2 it is slot 5, 6 or 7 as already set
-        ' here. Splitting or reordering this loop changes the picks.
+        ' Slots 0 to 4 pick one of three tokens, slots 5 to 9 one of four.
         For i = 0 To 4
             jz_site(i) = ((jz_site(i) Mod 3) + 1)
-            jz_site(i + 5) = (jz_site(i + 3) Mod 4) + 1
+            jz_site(i + 5) = (jz_site(i + 5) Mod 4) + 1
         Next
 
         For i = 0 To jz_site.Length - 1

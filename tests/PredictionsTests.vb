@@ -33,10 +33,10 @@ Public Class PredictionsTests
         ' 杀中码 misses once (2021005: 19 comes out), 杀尾码 never.
         Assert.Equal("1,1,0,2,3,0,0", J(c(c.Length - 2), 3, 15, 2))
 
-        ' Hot numbers drawn: 1 2 0 1 3 3 1 2, so the hot rule misses once (2021003) after a run of
+        ' Hot numbers drawn: 1 1 0 1 3 3 2 1, so the hot rule misses once (2021003) after a run of
         ' two.
         c = V(0, "第14-17项")
-        Assert.Equal("03 04 07 14 16 18 24 31 32 34,×,0", J(c(2), 8, 10))
+        Assert.Equal("04 16 18 20 23 26 29 30 31 34,×,0", J(c(2), 8, 10))
         Assert.Equal("1,0,0,1", J(c(c.Length - 2), 3, 9, 2))
         Assert.Equal("6,0,0,2", J(c(c.Length - 1), 3, 9, 2))
 
