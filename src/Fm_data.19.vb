@@ -70,7 +70,8 @@ Partial Public Class Fm_data
         Bar.Value = 0 : Bar.Visible = True : Bar.Maximum = Int(Dgw_d.RowCount / 100) + 1
         ' Each array has one slot per rule. S_Lx and S_ck hold the current winning and losing
         ' runs, S_Ltx and S_Lzx the longest ones, and S_Yz the hit count. A longest run is
-        ' recorded only when the opposite result ends it.
+        ' recorded when the opposite result ends it; the runs still open at the end are taken in
+        ' when the longest ones are shown.
         S_Lx = New Integer(6) {} : S_Yz = New Integer(6) {} : S_ck = New Integer(6) {} : S_Lzx = New Integer(6) {} : S_Ltx = New Integer(6) {}
         Dim QU_K As String
         S_x = 0 : For S_Row = 0 To S_rows
@@ -123,16 +124,18 @@ Partial Public Class Fm_data
                 '*******************************************************************************************************************************************
                 If KJHSDAKW = 1 Then
                     Dgw_v.Rows.Add(S_QH, S_qu)
-                    For S_Col = 1 To K_g.Length - 1 Step 2
-                        ' Maps verdict index 1, 3, ..., 13 to slot 0 to 6.
-                        MS_col = (S_Col + 1) / 2 - 1
-                        If K_g(S_Col) = "×" Then
-                            If S_Lx(MS_col) >= S_Ltx(MS_col) Then S_Ltx(MS_col) = S_Lx(MS_col) '最大连对 
-                            S_Lx(MS_col) = 0 : S_ck(MS_col) = S_ck(MS_col) + 1
-                        Else : If S_ck(MS_col) >= S_Lzx(MS_col) Then S_Lzx(MS_col) = S_ck(MS_col) '最大连错 
-                            S_ck(MS_col) = 0 : S_Lx(MS_col) = S_Lx(MS_col) + 1
-                        End If
-                    Next
+                    If Dgw_d.Rows(S_Row).Cells(1).Value.ToString <> Nothing Then
+                        For S_Col = 1 To K_g.Length - 1 Step 2
+                            ' Maps verdict index 1, 3, ..., 13 to slot 0 to 6.
+                            MS_col = (S_Col + 1) / 2 - 1
+                            If K_g(S_Col) = "×" Then
+                                If S_Lx(MS_col) >= S_Ltx(MS_col) Then S_Ltx(MS_col) = S_Lx(MS_col) '最大连对 
+                                S_Lx(MS_col) = 0 : S_ck(MS_col) = S_ck(MS_col) + 1
+                            Else : If S_ck(MS_col) >= S_Lzx(MS_col) Then S_Lzx(MS_col) = S_ck(MS_col) '最大连错 
+                                S_ck(MS_col) = 0 : S_Lx(MS_col) = S_Lx(MS_col) + 1
+                            End If
+                        Next
+                    End If
                     ' An undrawn row gets the predictions with "?" as its verdict and is not
                     ' counted in C_ok.
                     If Dgw_d.Rows(S_Row).Cells(1).Value.ToString <> Nothing Then
@@ -181,14 +184,15 @@ Partial Public Class Fm_data
         For S_Col = 0 To Dgw_v.ColumnCount - 1
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(S_Col).Style.BackColor = Color.PaleGreen
         Next
-        ' The last row is skipped, so hits come from every earlier row, and any verdict cell not
-        ' "×" counts as a hit.
-        For S_Row = 0 To Dgw_v.RowCount - 2
+        ' Only a "√" verdict counts as a hit, so the "?" of an undrawn row and the empty cells of
+        ' the marker rows count as none.
+        For S_Row = 0 To Dgw_v.RowCount - 1
             For S_Col = 3 To Dgw_v.ColumnCount - 1 Step 2
                 If Dgw_v.Rows(S_Row).Cells(S_Col).Value = "×" Then
                     Dgw_v.Rows(S_Row).Cells(S_Col).Style.ForeColor = Color.Black
                     Dgw_v.Rows(S_Row).Cells(S_Col).Style.BackColor = Color.LightGray
-                Else : S_Yz((S_Col - 1) / 2 - 1) += 1
+                ElseIf Dgw_v.Rows(S_Row).Cells(S_Col).Value = "√" Then
+                    S_Yz((S_Col - 1) / 2 - 1) += 1
                 End If
             Next
         Next S_Row
@@ -211,9 +215,9 @@ Partial Public Class Fm_data
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(S_Col).Value = Format((S_Yz((S_Col - 1) / 2 - 1) / C_ok) * 100, "0").PadLeft(2) + "%"
         Next
         Dgw_v.Rows.Add() : Dgw_v.Rows.Add("", "最大连错")
-        For S_Col = 3 To Dgw_v.ColumnCount - 1 Step 2 : Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(S_Col).Value = S_Lzx((S_Col - 1) / 2 - 1).ToString.PadLeft(3) : Next
+        For S_Col = 3 To Dgw_v.ColumnCount - 1 Step 2 : Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(S_Col).Value = Math.Max(S_Lzx((S_Col - 1) / 2 - 1), S_ck((S_Col - 1) / 2 - 1)).ToString.PadLeft(3) : Next
         Dgw_v.Rows.Add("", "最大连对")
-        For S_Col = 3 To Dgw_v.ColumnCount - 1 Step 2 : Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(S_Col).Value = S_Ltx((S_Col - 1) / 2 - 1).ToString.PadLeft(3) : Next
+        For S_Col = 3 To Dgw_v.ColumnCount - 1 Step 2 : Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(S_Col).Value = Math.Max(S_Ltx((S_Col - 1) / 2 - 1), S_Lx((S_Col - 1) / 2 - 1)).ToString.PadLeft(3) : Next
         ' Colors the five rows from the hit count down to the longest winning run. The 统计期 row
         ' keeps its own colors.
         For S_Row = Dgw_v.RowCount - 1 To Dgw_v.RowCount - 5 Step -1

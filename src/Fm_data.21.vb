@@ -446,25 +446,27 @@ Partial Public Class Fm_data
                 End If
                 '---------------------------
                 Dgw_v.Rows.Add(SN, SX)   '填充内容
-                ' sp and lc_t hold the current runs of right and wrong. hm_i and js_i keep the
-                ' longest runs. A longest run is recorded only when the opposite outcome ends it,
-                ' so a run still open at the last processed row is not counted.
-                For k = 0 To TF_z.Length - 1     '判断排除项与计数
-                    If TF_z(k) = "×" Then
-                        JS1 = JS1 + 1 '当期错误
-                        If Not (sp(k) < hm_i(k)) Then       ' 最大连对
-                            hm_i(k) = sp(k)
+                ' sp and lc_t hold the current runs of right and wrong over the drawn rows. hm_i
+                ' and js_i keep the longest runs. A longest run is recorded when the opposite
+                ' outcome ends it; the runs still open at the end are taken in when it is shown.
+                If Dgw_d.Rows(n).Cells(1).Value.ToString <> Nothing Then
+                    For k = 0 To TF_z.Length - 1     '判断排除项与计数
+                        If TF_z(k) = "×" Then
+                            JS1 = JS1 + 1 '当期错误
+                            If Not (sp(k) < hm_i(k)) Then       ' 最大连对
+                                hm_i(k) = sp(k)
+                            End If
+                            sp(k) = 0
+                            lc_t(k) = lc_t(k) + 1
+                        Else
+                            If Not (lc_t(k) < js_i(k)) Then    ' 最大连错
+                                js_i(k) = lc_t(k)
+                            End If
+                            lc_t(k) = 0
+                            sp(k) = sp(k) + 1     '连续正确次数
                         End If
-                        sp(k) = 0
-                        lc_t(k) = lc_t(k) + 1
-                    Else
-                        If Not (lc_t(k) < js_i(k)) Then    ' 最大连错
-                            js_i(k) = lc_t(k)
-                        End If
-                        lc_t(k) = 0
-                        sp(k) = sp(k) + 1     '连续正确次数
-                    End If
-                Next k
+                    Next k
+                End If
                 '-------------------------------------------
                 If Dgw_d.Rows(n).Cells(1).Value.ToString <> Nothing Then
                     JS3 = JS3 + 1  '当期正确
@@ -499,13 +501,14 @@ Partial Public Class Fm_data
             ' it.
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(k).Style.BackColor = Color.PaleGreen
         Next k
-        ' Leaves out the last grid row. Any cell that is not × counts as right, including ?.
-        For n = 0 To Dgw_v.RowCount - 2
+        ' Counts the √ cells of every row, so a drawn bottom row counts and the ? of an undrawn
+        ' row does not.
+        For n = 0 To Dgw_v.RowCount - 1
             For k = 2 To Dgw_v.ColumnCount - 2
                 If Dgw_v.Rows(n).Cells(k).Value = "×" Then
                     Dgw_v.Rows(n).Cells(k).Style.ForeColor = Color.Black
                     Dgw_v.Rows(n).Cells(k).Style.BackColor = Color.LightGray
-                Else
+                ElseIf Dgw_v.Rows(n).Cells(k).Value = "√" Then
                     zq_t(k - 2) = zq_t(k - 2) + 1       '列正确累加
                 End If
             Next k
@@ -535,12 +538,12 @@ Partial Public Class Fm_data
         '------------------
         Dgw_v.Rows.Add("", "最大连错")
         For n = 2 To Dgw_v.ColumnCount - 2
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(n).Value = js_i(n - 2).ToString.PadLeft(3)
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(n).Value = Math.Max(js_i(n - 2), lc_t(n - 2)).ToString.PadLeft(3)
         Next n
         '-------------------
         Dgw_v.Rows.Add("", "最大连对")
         For n = 2 To Dgw_v.ColumnCount - 2
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(n).Value = hm_i(n - 2).ToString.PadLeft(3)
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(n).Value = Math.Max(hm_i(n - 2), sp(n - 2)).ToString.PadLeft(3)
         Next n
         '---------------
         I = 0

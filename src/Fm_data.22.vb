@@ -275,25 +275,29 @@ Partial Public Class Fm_data
                 If Mid(NHou, 4, 2) = yc(8) Then tkt = 1
                 If tkt > 0 Then yc(9) = "×" Else yc(9) = "√"
                 Dgw_v.Rows.Add(New Object() {QHs, QH, NHou})
-                For ii = 1 To yc.Length - 1 Step 2
-                    ' Maps check positions 1, 3, 5, 7 and 9 to counters 0 to 4. Ybze and Yblc hold
-                    ' the current miss and hit runs, Yblz and Yblz2 their maxima.
-                    iii = (ii + 1) / 2 - 1
-                    If yc(ii) = "×" Then
+                If Dgw_d.Rows(i).Cells(1).Value.ToString <> Nothing Then
+                    For ii = 1 To yc.Length - 1 Step 2
+                        ' Maps check positions 1, 3, 5, 7 and 9 to counters 0 to 4. Ybze and Yblc
+                        ' hold the current miss and hit runs of the drawn rows, Yblz and Yblz2
+                        ' their maxima.
+                        iii = (ii + 1) / 2 - 1
+                        If yc(ii) = "×" Then
 
-                        ' A maximum run is only recorded when the opposite result breaks that run.
-                        If Yblc(iii) >= Yblz2(iii) Then Yblz2(iii) = Yblc(iii)
-                        Yblc(iii) = 0
+                            ' A maximum run is recorded when the opposite result breaks that run;
+                            ' the runs still open at the end are taken in when it is shown.
+                            If Yblc(iii) >= Yblz2(iii) Then Yblz2(iii) = Yblc(iii)
+                            Yblc(iii) = 0
 
-                        Ybze(iii) += 1
+                            Ybze(iii) += 1
 
-                    Else
-                        If Ybze(iii) >= Yblz(iii) Then Yblz(iii) = Ybze(iii)
-                        Ybze(iii) = 0
-                        Yblc(iii) += 1
+                        Else
+                            If Ybze(iii) >= Yblz(iii) Then Yblz(iii) = Ybze(iii)
+                            Ybze(iii) = 0
+                            Yblc(iii) += 1
 
-                    End If
-                Next
+                        End If
+                    Next
+                End If
 
                 If Dgw_d.Rows(i).Cells(1).Value.ToString <> Nothing Then
                     smax += 1
@@ -317,13 +321,13 @@ Partial Public Class Fm_data
         For ii = 0 To Dgw_v.ColumnCount - 1
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(ii).Style.BackColor = Color.PaleGreen
         Next
-        ' The final row, the undrawn prediction, is not counted as a hit.
-        For i = 0 To Dgw_v.RowCount - 2
+        ' Only √ counts as a hit, so the undrawn prediction's ? does not and a drawn final row does.
+        For i = 0 To Dgw_v.RowCount - 1
             For ii = 4 To Dgw_v.ColumnCount - 1 Step 2
                 If Dgw_v.Rows(i).Cells(ii).Value = "×" Then
                     Dgw_v.Rows(i).Cells(ii).Style.ForeColor = Color.Black
                     Dgw_v.Rows(i).Cells(ii).Style.BackColor = Color.LightGray
-                Else
+                ElseIf Dgw_v.Rows(i).Cells(ii).Value = "√" Then
                     ' Column 4 maps to counter 0 and column 12 to counter 4.
                     Ybc(ii / 2 - 2) += 1
                 End If
@@ -355,11 +359,11 @@ Partial Public Class Fm_data
         Dgw_v.Rows.Add()
         Dgw_v.Rows.Add(New Object() {"", "最大连错"})
         For i = 4 To Dgw_v.ColumnCount - 1 Step 2
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Value = Yblz(i / 2 - 2).ToString.PadLeft(3)
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Value = Math.Max(Yblz(i / 2 - 2), Ybze(i / 2 - 2)).ToString.PadLeft(3)
         Next
         Dgw_v.Rows.Add(New Object() {"", "最大连对"})
         For i = 4 To Dgw_v.ColumnCount - 1 Step 2
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Value = Yblz2(i / 2 - 2).ToString.PadLeft(3)
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Value = Math.Max(Yblz2(i / 2 - 2), Yblc(i / 2 - 2)).ToString.PadLeft(3)
         Next
         ' Colours the five rows from "正确期数" onward. The "统计期" row keeps its Gainsboro cells.
         For i = Dgw_v.RowCount - 1 To Dgw_v.RowCount - 5 Step -1

@@ -23,8 +23,8 @@ Partial Public Class Fm_data
         j = 0
 
         ' Find the last row with a front-zone draw; j becomes the row after it, so the loop below
-        ' also covers the next undrawn row. If that last drawn row is the final grid row, j stays
-        ' 0.
+        ' also covers the next undrawn row. If that last drawn row is the final grid row, the
+        ' search goes on to the drawn row above it and j is the final row.
         For i = Dgw_d.RowCount - 1 To 0 Step -1
             If Dgw_d.Rows(i).Cells(1).Value.ToString <> Nothing Then
                 If i + 1 <= Dgw_d.RowCount - 1 Then j = i + 1 : Exit For
@@ -194,21 +194,23 @@ Partial Public Class Fm_data
                 If f_q = 0 Then aa(9) = "×" Else aa(9) = "√"
 
                 Dgw_v.Rows.Add(ji, sh, hj)
-                ' bb and bl hold the current miss and hit runs; their maxima are only updated when
-                ' the opposite result ends a run, so a run still open at the last row is not
-                ' included.
-                For kk = 0 To aa.Length - 1
-                    If aa(kk) = "×" Then
-                        tm += 1
-                        If bl(kk) >= bll(kk) Then bll(kk) = bl(kk)
-                        bl(kk) = 0
-                        bb(kk) += 1 ' 为阐错误进行计数
-                    Else
-                        If bb(kk) >= bx(kk) Then bx(kk) = bb(kk)
-                        bb(kk) = 0
-                        bl(kk) += 1  '为阐正确进行计数
-                    End If
-                Next
+                ' bb and bl hold the current miss and hit runs of the drawn rows; their maxima are
+                ' updated when the opposite result ends a run, and the runs still open at the last
+                ' drawn row are taken in when the maxima are shown.
+                If Dgw_d.Rows(i).Cells(1).Value.ToString <> Nothing Then
+                    For kk = 0 To aa.Length - 1
+                        If aa(kk) = "×" Then
+                            tm += 1
+                            If bl(kk) >= bll(kk) Then bll(kk) = bl(kk)
+                            bl(kk) = 0
+                            bb(kk) += 1 ' 为阐错误进行计数
+                        Else
+                            If bb(kk) >= bx(kk) Then bx(kk) = bb(kk)
+                            bb(kk) = 0
+                            bl(kk) += 1  '为阐正确进行计数
+                        End If
+                    Next
+                End If
                 ' Only drawn rows get marks and a total, and count towards q_t and sa.
                 If Dgw_d.Rows(i).Cells(1).Value.ToString <> Nothing Then
                     q_t += 1 ' 为统计正确进行计数
@@ -241,13 +243,13 @@ Partial Public Class Fm_data
         For ii = 0 To Dgw_v.ColumnCount - 1
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(ii).Style.BackColor = Color.PaleGreen
         Next
-        ' The last row is skipped so the pending row's "?" marks are not counted as hits.
-        For i = 0 To Dgw_v.RowCount - 2
+        ' Only "√" counts as a hit, so the pending row's "?" marks do not and a drawn last row does.
+        For i = 0 To Dgw_v.RowCount - 1
             For ii = 3 To Dgw_v.ColumnCount - 2
                 If Dgw_v.Rows(i).Cells(ii).Value = "×" Then
                     Dgw_v.Rows(i).Cells(ii).Style.ForeColor = Color.Black
                     Dgw_v.Rows(i).Cells(ii).Style.BackColor = Color.LightGray
-                Else
+                ElseIf Dgw_v.Rows(i).Cells(ii).Value = "√" Then
                     sc(ii - 3) += 1
                 End If
             Next
@@ -275,11 +277,11 @@ Partial Public Class Fm_data
         Dgw_v.Rows.Add()
         Dgw_v.Rows.Add("", "最大连错")
         For kk = 3 To Dgw_v.ColumnCount - 2
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(kk).Value = bx(kk - 3).ToString.PadLeft(3)
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(kk).Value = Math.Max(bx(kk - 3), bb(kk - 3)).ToString.PadLeft(3)
         Next
         Dgw_v.Rows.Add("", "最大连对")
         For kk = 3 To Dgw_v.ColumnCount - 2
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(kk).Value = bll(kk - 3).ToString.PadLeft(3)
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(kk).Value = Math.Max(bll(kk - 3), bl(kk - 3)).ToString.PadLeft(3)
         Next
 
         tm = 0

@@ -32,6 +32,9 @@ Public Class PredictionsTests
         Assert.Equal("[注册]", c(8)(2))
         ' 杀中码 misses once (2021005: 19 comes out), 杀尾码 never.
         Assert.Equal("1,1,0,2,3,0,0", J(c(c.Length - 2), 3, 15, 2))
+        ' Only √ is a hit, so the [注册] rows add none; 杀尾码's run of eight is still open.
+        Assert.Equal("7,7,8,6,4,8,8", J(c(c.Length - 5), 3, 15, 2))
+        Assert.Equal("7,4,8,6,3,8,8", J(c(c.Length - 1), 3, 15, 2))
 
         ' Hot numbers drawn: 1 1 0 1 3 3 2 1, so the hot rule misses once (2021003) after a run of
         ' two.
@@ -44,6 +47,8 @@ Public Class PredictionsTests
         c = V(0, "前区预测容错")
         Assert.Equal("4", c(0)(19))
         Assert.Equal("0】  1  10%", c(c.Length - 5)(19))
+        ' 杀跨度 holds at all ten draws, 杀1/5合 at the last four.
+        Assert.Equal("10,5,6,4", J(c(c.Length - 1), 2, 5))
 
         ' With 29 in place of 35 the first draw has tail 9, the last of the predicted tails 489.
         Dim rows = Draws.Sample.ToArray()
@@ -61,7 +66,7 @@ Public Class PredictionsTests
         Dim c = V(1, "后区第1-5项")
         Assert.Equal("5,×,7,√,0,√,04,×,11,√", J(c(4), 3, 12))
         Assert.Equal("8,10,9,8,8", J(c(c.Length - 5), 4, 12, 2))
-        Assert.Equal("4,0,7,4,3", J(c(c.Length - 1), 4, 12, 2))
+        Assert.Equal("4,10,7,4,3", J(c(c.Length - 1), 4, 12, 2))
 
         ' 05 06 has neither number among the hot ones. The rows that show only the marker add no
         ' correct draw.
@@ -74,6 +79,18 @@ Public Class PredictionsTests
         c = V(1, "后区预测容错")
         Assert.Equal("√,√,×,√,×,√,×,√,√,√,3", J(c(7), 3, 13))
         Assert.Equal("0】  3  30%", c(c.Length - 5)(13))
+        Assert.Equal("4,10,7,4,3,10,6,6,10,4", J(c(c.Length - 1), 3, 12))
+
+        ' With 2021010 as the bottom row its marks count too: 杀和尾 holds at all ten draws.
+        Dim drawn = Draws.Sample.Take(10).ToArray()
+        Try
+            c = Draws.View(2, 1, "后区第1-5项", "50", drawn)
+            Assert.Equal("8,10,9,8,8", J(c(c.Length - 5), 4, 12, 2))
+            c = Draws.View(2, 1, "后区预测容错", "50", drawn)
+            Assert.Equal("8,10,9,8,8,10,8,9,10,8", J(c(c.Length - 5), 3, 12))
+        Finally
+            Draws.CloseData()
+        End Try
 
         ' 66 pairs less 30 for 2021002; 03 04 sums to 7 as 01 06 did before it. 2021001 has no
         ' earlier draw, so its own 02 11 is not history and it holds.
