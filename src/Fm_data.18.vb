@@ -423,22 +423,24 @@ Partial Public Class Fm_data
 
                 Dgw_v.Rows.Add(chk_str1, str_sy)
 
-                ' n = 1, 3 ... 11 maps to rules 0..5. Each mark ends the opposite run, and a best
-                ' run is recorded only when it is ended that way. A run still open after the last
-                ' row is not counted.
-                For n = 1 To chk_result.Length - 1 Step 2
-                    jk_hang = (n + 1) / 2 - 1
-                    If chk_result(n) = "×" Then
-                        If zhengque_l(jk_hang) >= zhengji_lk_z(jk_hang) Then zhengji_lk_z(jk_hang) = zhengque_l(jk_hang)
-                        zhengque_l(jk_hang) = 0
-                        zhengjifu(jk_hang) = zhengjifu(jk_hang) + 1
-                    Else
-                        If zhengjifu(jk_hang) >= zhengji_lk_l(jk_hang) Then zhengji_lk_l(jk_hang) = zhengjifu(jk_hang)
-                        zhengjifu(jk_hang) = 0
-                        zhengque_l(jk_hang) = zhengque_l(jk_hang) + 1
+                ' n = 1, 3 ... 11 maps to rules 0..5 over the drawn rows. Each mark ends the
+                ' opposite run, and a best run is recorded when it is ended that way; the runs
+                ' still open are taken in when the best runs are shown.
+                If Dgw_d.Rows(i).Cells(1).Value.ToString <> Nothing Then
+                    For n = 1 To chk_result.Length - 1 Step 2
+                        jk_hang = (n + 1) / 2 - 1
+                        If chk_result(n) = "×" Then
+                            If zhengque_l(jk_hang) >= zhengji_lk_z(jk_hang) Then zhengji_lk_z(jk_hang) = zhengque_l(jk_hang)
+                            zhengque_l(jk_hang) = 0
+                            zhengjifu(jk_hang) = zhengjifu(jk_hang) + 1
+                        Else
+                            If zhengjifu(jk_hang) >= zhengji_lk_l(jk_hang) Then zhengji_lk_l(jk_hang) = zhengjifu(jk_hang)
+                            zhengjifu(jk_hang) = 0
+                            zhengque_l(jk_hang) = zhengque_l(jk_hang) + 1
 
-                    End If
-                Next
+                        End If
+                    Next
+                End If
                 If Dgw_d.Rows(i).Cells(1).Value.ToString <> Nothing Then
 
                     chuxiansite1 = chuxiansite1 + 1
@@ -474,13 +476,13 @@ Partial Public Class Fm_data
         For n = 0 To Dgw_v.ColumnCount - 1
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(n).Style.BackColor = Color.PaleGreen
         Next
-        ' Stops before the last row, so the pending row's "?" marks are not counted as hits.
-        For i = 0 To Dgw_v.RowCount - 2
+        ' Only "√" counts as a hit, so the pending row's "?" marks do not and a drawn last row does.
+        For i = 0 To Dgw_v.RowCount - 1
             For n = 3 To Dgw_v.ColumnCount - 1 Step 2
                 If Dgw_v.Rows(i).Cells(n).Value = "×" Then
                     Dgw_v.Rows(i).Cells(n).Style.ForeColor = Color.Black
                     Dgw_v.Rows(i).Cells(n).Style.BackColor = Color.LightGray
-                Else
+                ElseIf Dgw_v.Rows(i).Cells(n).Value = "√" Then
                     zhengque_q_(((n - 1) / 2) - 1) = zhengque_q_(((n - 1) / 2) - 1) + 1
                 End If
             Next
@@ -510,12 +512,12 @@ Partial Public Class Fm_data
         Dgw_v.Rows.Add()
         Dgw_v.Rows.Add("", "最大连错")
         For i = 3 To Dgw_v.ColumnCount - 1 Step 2
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Value = zhengji_lk_l(((i - 1) / 2) - 1).ToString.PadLeft(3)
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Value = Math.Max(zhengji_lk_l(((i - 1) / 2) - 1), zhengjifu(((i - 1) / 2) - 1)).ToString.PadLeft(3)
         Next
 
         Dgw_v.Rows.Add("", "最大连对")
         For i = 3 To Dgw_v.ColumnCount - 1 Step 2
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Value = zhengji_lk_z(((i - 1) / 2) - 1).ToString.PadLeft(3)
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Value = Math.Max(zhengji_lk_z(((i - 1) / 2) - 1), zhengque_l(((i - 1) / 2) - 1)).ToString.PadLeft(3)
 
         Next
 

@@ -242,20 +242,22 @@ Partial Public Class Fm_data
 
                     Dgw_v.Rows.Add(Q, r)
                     ' X maps verdict slots 1, 3, 5, 7 to checks 0-3. Z and S are the current right
-                    ' and wrong runs. B1 and S1 keep their longest, taken when the opposite
-                    ' verdict ends a run.
-                    For N = 1 To z33.Length - 1 Step 2
-                        X = (N + 1) / 2 - 1
-                        If z33(N) = "×" Then
-                            If Z(X) >= B1(X) Then B1(X) = Z(X)
-                            Z(X) = 0
-                            S(X) = S(X) + 1
-                        Else
-                            If S(X) >= S1(X) Then S1(X) = S(X)
-                            S(X) = 0
-                            Z(X) = Z(X) + 1
-                        End If
-                    Next
+                    ' and wrong runs of the drawn rows. B1 and S1 keep their longest, taken when the
+                    ' opposite verdict ends a run; the runs still open are taken in when shown.
+                    If Dgw_d.Rows(N1).Cells(1).Value.ToString <> vbNullString Then
+                        For N = 1 To z33.Length - 1 Step 2
+                            X = (N + 1) / 2 - 1
+                            If z33(N) = "×" Then
+                                If Z(X) >= B1(X) Then B1(X) = Z(X)
+                                Z(X) = 0
+                                S(X) = S(X) + 1
+                            Else
+                                If S(X) >= S1(X) Then S1(X) = S(X)
+                                S(X) = 0
+                                Z(X) = Z(X) + 1
+                            End If
+                        Next
+                    End If
 
                     ' Only rows with a result get the hot count and real verdicts. The pending row
                     ' shows predictions with "?" marks.
@@ -325,14 +327,14 @@ Partial Public Class Fm_data
         For N = 0 To Dgw_v.ColumnCount - 1
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(N).Style.BackColor = PaleGreen
         Next
-        ' Stops before the pending row so its "?" marks are not counted. B counts every verdict
-        ' cell that is not "×".
+        ' Stops before the pending row so its "?" marks are not counted. B counts the "√" cells,
+        ' so the marker rows add none.
         For N = 0 To Dgw_v.RowCount - 2
             For N1 = 3 To Dgw_v.ColumnCount - 1 Step 2
                 If Dgw_v.Rows(N).Cells(N1).Value = "×" Then
                     Dgw_v.Rows(N).Cells(N1).Style.ForeColor = Color.Black
                     Dgw_v.Rows(N).Cells(N1).Style.BackColor = Color.LightGray
-                Else
+                ElseIf Dgw_v.Rows(N).Cells(N1).Value = "√" Then
                     B((N1 - 1) / 2 - 1) = B((N1 - 1) / 2 - 1) + 1
                 End If
             Next
@@ -368,12 +370,12 @@ Partial Public Class Fm_data
         Dgw_v.Rows.Add()
         Dgw_v.Rows.Add("", "最大连错")
         For N = 3 To Dgw_v.ColumnCount - 1 Step 2
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(N).Value = S1((N - 1) / 2 - 1).ToString.PadLeft(3)
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(N).Value = Math.Max(S1((N - 1) / 2 - 1), S((N - 1) / 2 - 1)).ToString.PadLeft(3)
         Next
 
         Dgw_v.Rows.Add("", "最大连对")
         For N = 3 To Dgw_v.ColumnCount - 1 Step 2
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(N).Value = B1((N - 1) / 2 - 1).ToString.PadLeft(3)
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(N).Value = Math.Max(B1((N - 1) / 2 - 1), Z((N - 1) / 2 - 1)).ToString.PadLeft(3)
         Next
         ' Colours the five summary rows below the "统计期" header row.
         For N = Dgw_v.RowCount - 1 To Dgw_v.RowCount - 5 Step -1

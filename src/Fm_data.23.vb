@@ -186,27 +186,30 @@ Partial Public Class Fm_data
                     Dgw_v.Rows.Add(qh_, hq, lNN_tun)
                     Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(Dgw_v.ColumnCount - 1).Value = coutN_Y
                     '-------------------------------------- v
-                    For s = 1 To str_YZ.Length - 1 Step 2
-                        ' Maps check slot s = 1, 3, 5, 7, 9 to streak index 0 to 4; s + 1 is even,
-                        ' so the division is exact.
-                        Dim j_r As Integer = (s + 1) / 2 - 1
-                        ' n_HitTotal holds the current run of misses and hNmYN the current run of
-                        ' hits. A run's length is saved into its maximum only when the opposite
-                        ' result breaks it, so a run still going on the last row is not counted.
-                        If str_YZ(s) = "×" Then
-                            If hNmYN(j_r) >= hNmYN_max(j_r) Then
-                                hNmYN_max(j_r) = hNmYN(j_r)
+                    If Me.Dgw_d.Rows(i).Cells(1).Value.ToString <> Nothing Then
+                        For s = 1 To str_YZ.Length - 1 Step 2
+                            ' Maps check slot s = 1, 3, 5, 7, 9 to streak index 0 to 4; s + 1 is even,
+                            ' so the division is exact.
+                            Dim j_r As Integer = (s + 1) / 2 - 1
+                            ' n_HitTotal holds the current run of misses and hNmYN the current run of
+                            ' hits over the drawn rows. A run's length is saved into its maximum when
+                            ' the opposite result breaks it; the runs still open are taken in when
+                            ' the maxima are shown.
+                            If str_YZ(s) = "×" Then
+                                If hNmYN(j_r) >= hNmYN_max(j_r) Then
+                                    hNmYN_max(j_r) = hNmYN(j_r)
+                                End If
+                                hNmYN(j_r) = 0
+                                n_HitTotal(j_r) += 1
+                            Else
+                                If n_HitTotal(j_r) >= hNmNY(j_r) Then
+                                    hNmNY(j_r) = n_HitTotal(j_r)
+                                End If
+                                n_HitTotal(j_r) = 0
+                                hNmYN(j_r) += 1
                             End If
-                            hNmYN(j_r) = 0
-                            n_HitTotal(j_r) += 1
-                        Else
-                            If n_HitTotal(j_r) >= hNmNY(j_r) Then
-                                hNmNY(j_r) = n_HitTotal(j_r)
-                            End If
-                            n_HitTotal(j_r) = 0
-                            hNmYN(j_r) += 1
-                        End If
-                    Next
+                        Next
+                    End If
                     '-------------------------------------- ^
 
                     If Me.Dgw_d.Rows(i).Cells(1).Value.ToString <> Nothing Then
@@ -318,11 +321,11 @@ Partial Public Class Fm_data
         '--------------------------------------------------- ^
         Me.Dgw_v.Rows.Add() : Me.Dgw_v.Rows.Add("", "最大连错")
         For i = 4 To Me.Dgw_v.ColumnCount - 2 Step 2
-            Me.Dgw_v.Rows(Me.Dgw_v.RowCount - 1).Cells(i).Value = hNmNY(i / 2 - 2).ToString.PadLeft(3)
+            Me.Dgw_v.Rows(Me.Dgw_v.RowCount - 1).Cells(i).Value = Math.Max(hNmNY(i / 2 - 2), n_HitTotal(i / 2 - 2)).ToString.PadLeft(3)
         Next
         Me.Dgw_v.Rows.Add("", "最大连对")
         For i = 4 To Me.Dgw_v.ColumnCount - 2 Step 2
-            Me.Dgw_v.Rows(Me.Dgw_v.RowCount - 1).Cells(i).Value = hNmYN_max(i / 2 - 2).ToString.PadLeft(3)
+            Me.Dgw_v.Rows(Me.Dgw_v.RowCount - 1).Cells(i).Value = Math.Max(hNmYN_max(i / 2 - 2), hNmYN(i / 2 - 2)).ToString.PadLeft(3)
         Next
 
         ' Shades the last five summary rows: correct count, rate, spacer, longest miss run and

@@ -24,7 +24,7 @@ Public Class PredictionsTests
         Dim c = V(0, "第1-6项")
         Assert.Equal("6,×,8,√,3,×", J(c(5), 4, 9))
         Assert.Equal("10,8,9,7,9,10", J(c(c.Length - 5), 3, 13, 2))
-        Assert.Equal("0,5,6,3,2,0", J(c(c.Length - 1), 3, 13, 2))
+        Assert.Equal("10,5,6,4,7,10", J(c(c.Length - 1), 3, 13, 2))
 
         ' 2021001: first number 01 killed, no tail 4, 8 or 9, parity 11 of 01 and 35 killed.
         c = V(0, "第7-13项")
@@ -36,12 +36,13 @@ Public Class PredictionsTests
         Assert.Equal("7,7,8,6,4,8,8", J(c(c.Length - 5), 3, 15, 2))
         Assert.Equal("7,4,8,6,3,8,8", J(c(c.Length - 1), 3, 15, 2))
 
-        ' Hot numbers drawn: 1 1 0 1 3 3 2 1, so the hot rule misses once (2021003) after a run of
-        ' two.
+        ' Hot numbers drawn: 1 1 0 1 3 3 2 1, so the hot rule misses once (2021003) between runs of
+        ' two and five; the [注册] rows add no correct draw.
         c = V(0, "第14-17项")
         Assert.Equal("04 16 18 20 23 26 29 30 31 34,×,0", J(c(2), 8, 10))
         Assert.Equal("1,0,0,1", J(c(c.Length - 2), 3, 9, 2))
-        Assert.Equal("6,0,0,2", J(c(c.Length - 1), 3, 9, 2))
+        Assert.Equal("7,8,8,7", J(c(c.Length - 5), 3, 9, 2))
+        Assert.Equal("6,8,8,5", J(c(c.Length - 1), 3, 9, 2))
 
         ' Wrong rules per draw 4 1 3 1 3 2 2 0 3 1; one draw with none.
         c = V(0, "前区预测容错")
@@ -73,7 +74,7 @@ Public Class PredictionsTests
         c = V(1, "后区第6-10项")
         Assert.Equal("01 09 10 11 12,×,0", J(c(1), 11, 13))
         Assert.Equal("8,6,7,8,6", J(c(c.Length - 5), 4, 12, 2))
-        Assert.Equal("0,6,3,0,3", J(c(c.Length - 1), 4, 12, 2))
+        Assert.Equal("8,6,4,8,3", J(c(c.Length - 1), 4, 12, 2))
 
         ' 05 12: tail difference 3, prime pattern 10 and B 12 killed.
         c = V(1, "后区预测容错")
