@@ -273,8 +273,8 @@ System.ComponentModel.ListSortDirection.Ascending
                 ' Index 0 is not tracked here.
                 For n = 1 To 32
                     If c0(n) = 1 Then
-                        ' A longest value is only taken when a streak ends. A miss or run still
-                        ' going at the last draw shows only in the current column.
+                        ' A longest value is only taken here when a streak ends. A miss or run
+                        ' still going at the last draw is taken in when the rows are listed.
                         If ch1(n) >= ch2(n) Then ch2(n) = ch1(n)
                         ch1(n) = 0 : ch4(n) = ch4(n) + 1
                     ElseIf c0(n) = 0 Then
@@ -288,7 +288,7 @@ System.ComponentModel.ListSortDirection.Ascending
         ' For five distinct ascending numbers the fourth exceeds the second by at least 2, so rows
         ' start at 2.
         For x = 2 To 32
-            Dgw_v.Rows.Add(x.ToString, cf(x).ToString.PadLeft(3), ch2(x).ToString.PadLeft(3), ch1(x).ToString.PadLeft(3), ch3(x).ToString.PadLeft(3), ch4(x).ToString.PadLeft(3))
+            Dgw_v.Rows.Add(x.ToString, cf(x).ToString.PadLeft(3), Math.Max(ch2(x), ch1(x)).ToString.PadLeft(3), ch1(x).ToString.PadLeft(3), Math.Max(ch3(x), ch4(x)).ToString.PadLeft(3), ch4(x).ToString.PadLeft(3))
         Next
         Bar.Value = 0 : Bar.Visible = False
         If Dgw_v.RowCount > 0 Then Dgw_v.CurrentCell = Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(0)
@@ -351,7 +351,7 @@ System.ComponentModel.ListSortDirection.Ascending
             If y Mod 100 = 0 Then z = z + 1 : Bar.Value = z : Bar.PerformStep()
         Next
         For x = 0 To 6
-            Dgw_v.Rows.Add(x.ToString, cf(x).ToString.PadLeft(3), ch2(x).ToString.PadLeft(3), ch1(x).ToString.PadLeft(3), ch3(x).ToString.PadLeft(3), ch4(x).ToString.PadLeft(3))
+            Dgw_v.Rows.Add(x.ToString, cf(x).ToString.PadLeft(3), Math.Max(ch2(x), ch1(x)).ToString.PadLeft(3), ch1(x).ToString.PadLeft(3), Math.Max(ch3(x), ch4(x)).ToString.PadLeft(3), ch4(x).ToString.PadLeft(3))
         Next
         Bar.Value = 0 : Bar.Visible = False
         If Dgw_v.RowCount > 0 Then Dgw_v.CurrentCell = Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(0)
@@ -413,7 +413,7 @@ System.ComponentModel.ListSortDirection.Ascending
         Next
         ' Only spans 4 to 34 are listed. Counts for 0 to 3 are kept but not shown.
         For x = 4 To 34
-            Dgw_v.Rows.Add(x.ToString, cf(x).ToString.PadLeft(3), ch2(x).ToString.PadLeft(3), ch1(x).ToString.PadLeft(3), ch3(x).ToString.PadLeft(3), ch4(x).ToString.PadLeft(3))
+            Dgw_v.Rows.Add(x.ToString, cf(x).ToString.PadLeft(3), Math.Max(ch2(x), ch1(x)).ToString.PadLeft(3), ch1(x).ToString.PadLeft(3), Math.Max(ch3(x), ch4(x)).ToString.PadLeft(3), ch4(x).ToString.PadLeft(3))
         Next
         Bar.Value = 0 : Bar.Visible = False
         If Dgw_v.RowCount > 0 Then Dgw_v.CurrentCell = Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(0)
@@ -475,7 +475,7 @@ System.ComponentModel.ListSortDirection.Ascending
         Next
         ' Only spreads 1 to 31 are listed. Counts for 0 are kept but not shown.
         For x = 1 To 31
-            Dgw_v.Rows.Add(x.ToString, cf(x).ToString.PadLeft(3), ch2(x).ToString.PadLeft(3), ch1(x).ToString.PadLeft(3), ch3(x).ToString.PadLeft(3), ch4(x).ToString.PadLeft(3))
+            Dgw_v.Rows.Add(x.ToString, cf(x).ToString.PadLeft(3), Math.Max(ch2(x), ch1(x)).ToString.PadLeft(3), ch1(x).ToString.PadLeft(3), Math.Max(ch3(x), ch4(x)).ToString.PadLeft(3), ch4(x).ToString.PadLeft(3))
         Next
         Bar.Value = 0 : Bar.Visible = False
         If Dgw_v.RowCount > 0 Then Dgw_v.CurrentCell = Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(0)

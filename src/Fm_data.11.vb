@@ -71,9 +71,9 @@ Partial Public Class Fm_data
                 Exist_num(slant_int) = 1
                 counts(slant_int) += 1
                 ' For the value that appeared, its absence run ends and its streak grows. For
-                ' every other value, the streak ends and the absence grows. The maxima change only
-                ' when a run ends, so a run still open at the last row shows only in the current
-                ' columns.
+                ' every other value, the streak ends and the absence grows. The maxima change here
+                ' only when a run ends; the run still open at the last row is taken in when the
+                ' rows are listed.
                 For j As Integer = 0 To 30
                     If Exist_num(j) = 1 Then
                         If lou_num(j) >= lou_num_max(j) Then lou_num_max(j) = lou_num(j)
@@ -94,7 +94,7 @@ Partial Public Class Fm_data
         Next
         ' Rows.Add is given six cells, so the seventh column stays empty.
         For i = 0 To 30
-            Dgw_v.Rows.Add(i.ToString(), counts(i).ToString().PadLeft(3), lou_num_max(i).ToString().PadLeft(3), lou_num(i).ToString().PadLeft(3), lian_num_max(i).ToString().PadLeft(3), lian_num(i).ToString().PadLeft(3))
+            Dgw_v.Rows.Add(i.ToString(), counts(i).ToString().PadLeft(3), Max(lou_num_max(i), lou_num(i)).ToString().PadLeft(3), lou_num(i).ToString().PadLeft(3), Max(lian_num_max(i), lian_num(i)).ToString().PadLeft(3), lian_num(i).ToString().PadLeft(3))
         Next
         Bar.Value = 0 : Bar.Visible = False
         ' Selects the last result row so the grid scrolls to it.
@@ -165,7 +165,7 @@ Partial Public Class Fm_data
             End If
         Next
         For i = 15 To 165
-            Dgw_v.Rows.Add(i.ToString(), counts(i).ToString().PadLeft(3), lou_num_max(i).ToString().PadLeft(3), lou_num(i).ToString().PadLeft(3), lian_num_max(i).ToString().PadLeft(3), lian_num(i).ToString().PadLeft(3))
+            Dgw_v.Rows.Add(i.ToString(), counts(i).ToString().PadLeft(3), Max(lou_num_max(i), lou_num(i)).ToString().PadLeft(3), lou_num(i).ToString().PadLeft(3), Max(lian_num_max(i), lian_num(i)).ToString().PadLeft(3), lian_num(i).ToString().PadLeft(3))
         Next
         Bar.Value = 0 : Bar.Visible = False
         If Dgw_v.RowCount > 0 Then Me.Dgw_v.CurrentCell = Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(0)
@@ -231,7 +231,7 @@ Partial Public Class Fm_data
             End If
         Next
         For i = 0 To 9
-            Dgw_v.Rows.Add(i.ToString(), counts(i).ToString().PadLeft(3), lou_num_max(i).ToString().PadLeft(3), lou_num(i).ToString().PadLeft(3), lian_num_max(i).ToString().PadLeft(3), lian_num(i).ToString().PadLeft(3))
+            Dgw_v.Rows.Add(i.ToString(), counts(i).ToString().PadLeft(3), Max(lou_num_max(i), lou_num(i)).ToString().PadLeft(3), lou_num(i).ToString().PadLeft(3), Max(lian_num_max(i), lian_num(i)).ToString().PadLeft(3), lian_num(i).ToString().PadLeft(3))
         Next
         Bar.Value = 0 : Bar.Visible = False
         If Dgw_v.RowCount > 0 Then Me.Dgw_v.CurrentCell = Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(0)
@@ -296,7 +296,7 @@ Partial Public Class Fm_data
             End If
         Next
         For i = 0 To 9
-            Dgw_v.Rows.Add(i.ToString(), counts(i).ToString().PadLeft(3), lou_num_max(i).ToString().PadLeft(3), lou_num(i).ToString().PadLeft(3), lian_num_max(i).ToString().PadLeft(3), lian_num(i).ToString().PadLeft(3))
+            Dgw_v.Rows.Add(i.ToString(), counts(i).ToString().PadLeft(3), Max(lou_num_max(i), lou_num(i)).ToString().PadLeft(3), lou_num(i).ToString().PadLeft(3), Max(lian_num_max(i), lian_num(i)).ToString().PadLeft(3), lian_num(i).ToString().PadLeft(3))
         Next
         Bar.Value = 0 : Bar.Visible = False
         If Dgw_v.RowCount > 0 Then Me.Dgw_v.CurrentCell = Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(0)
@@ -360,7 +360,7 @@ Partial Public Class Fm_data
             End If
         Next
         For i = 0 To 9
-            Dgw_v.Rows.Add(i.ToString(), counts(i).ToString().PadLeft(3), lou_num_max(i).ToString().PadLeft(3), lou_num(i).ToString().PadLeft(3), lian_num_max(i).ToString().PadLeft(3), lian_num(i).ToString().PadLeft(3))
+            Dgw_v.Rows.Add(i.ToString(), counts(i).ToString().PadLeft(3), Max(lou_num_max(i), lou_num(i)).ToString().PadLeft(3), lou_num(i).ToString().PadLeft(3), Max(lian_num_max(i), lian_num(i)).ToString().PadLeft(3), lian_num(i).ToString().PadLeft(3))
         Next
         Bar.Value = 0 : Bar.Visible = False
         If Dgw_v.RowCount > 0 Then Me.Dgw_v.CurrentCell = Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(0)
@@ -425,7 +425,7 @@ Partial Public Class Fm_data
             End If
         Next
         For i = 0 To 9
-            Dgw_v.Rows.Add(i.ToString(), counts(i).ToString().PadLeft(3), lou_num_max(i).ToString().PadLeft(3), lou_num(i).ToString().PadLeft(3), lian_num_max(i).ToString().PadLeft(3), lian_num(i).ToString().PadLeft(3))
+            Dgw_v.Rows.Add(i.ToString(), counts(i).ToString().PadLeft(3), Max(lou_num_max(i), lou_num(i)).ToString().PadLeft(3), lou_num(i).ToString().PadLeft(3), Max(lian_num_max(i), lian_num(i)).ToString().PadLeft(3), lian_num(i).ToString().PadLeft(3))
         Next
         Bar.Value = 0 : Bar.Visible = False
         If Dgw_v.RowCount > 0 Then Me.Dgw_v.CurrentCell = Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(0)

@@ -250,8 +250,8 @@ Partial Public Class Fm_data
                     int_Cs(m_x) = int_Cs(m_x) + 1
                     int_tj(m_x) = 1
                 Next
-                ' A maximum is updated only when a run ends. A run still open at the last draw
-                ' therefore shows in the current column but not in the maximum.
+                ' A maximum is updated here only when a run ends. A run still open at the last
+                ' draw is taken into the maximum when the rows are listed.
                 For n_x = 1 To 35
                     If int_tj(n_x) = 1 Then
                         If int_lhzd(n_x) >= int_yl(n_x) Then int_yl(n_x) = int_lhzd(n_x)
@@ -271,7 +271,7 @@ Partial Public Class Fm_data
         Next
         For i = 1 To 35
             ' "#00" gives two-digit labels, so 7 shows as "07".
-            Dgw_v.Rows.Add(i.ToString("#00"), int_Cs(i).ToString.PadLeft(3), int_yl(i).ToString.PadLeft(3), int_lhzd(i).ToString.PadLeft(3), int_lc(i).ToString.PadLeft(3), int_lczd(i).ToString.PadLeft(3))
+            Dgw_v.Rows.Add(i.ToString("#00"), int_Cs(i).ToString.PadLeft(3), Math.Max(int_yl(i), int_lhzd(i)).ToString.PadLeft(3), int_lhzd(i).ToString.PadLeft(3), Math.Max(int_lc(i), int_lczd(i)).ToString.PadLeft(3), int_lczd(i).ToString.PadLeft(3))
         Next i
         Bar.Value = 0 : Bar.Visible = False
         If Dgw_v.RowCount > 0 Then
@@ -353,7 +353,7 @@ Partial Public Class Fm_data
 
         Next
         For i = 0 To 9
-            Dgw_v.Rows.Add(i.ToString, int_Cs(i).ToString.PadLeft(3), int_yl(i).ToString.PadLeft(3), int_lhzd(i).ToString.PadLeft(3), int_lc(i).ToString.PadLeft(3), int_lczd(i).ToString.PadLeft(3))
+            Dgw_v.Rows.Add(i.ToString, int_Cs(i).ToString.PadLeft(3), Math.Max(int_yl(i), int_lhzd(i)).ToString.PadLeft(3), int_lhzd(i).ToString.PadLeft(3), Math.Max(int_lc(i), int_lczd(i)).ToString.PadLeft(3), int_lczd(i).ToString.PadLeft(3))
         Next i
         Dgw_v.Rows(0).Cells(6).Value = "注:同一期如出相同尾号只计数一次!"
         Bar.Value = 0 : Bar.Visible = False

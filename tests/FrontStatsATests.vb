@@ -19,7 +19,7 @@ Public Class FrontStatsATests
             Assert.Equal("05 11 12 28 33,6,28,6,4,89,19,49,40,16,73,61,28,5,1,1,16,1,24,3,3,3", R(v, "2021003", 22))
             Assert.Equal("AC值", v(11)(2))
             ' 07 in 001, 002, 005: misses 2 between, 5 at the end, a run of 2.
-            Assert.Equal("3,2,5,2,0", R(Draws.View(1, 0, "前号次数"), "07"))
+            Assert.Equal("3,5,5,2,0", R(Draws.View(1, 0, "前号次数"), "07"))
             ' Tail 1 in 001, 003, 004, 006, 008, 010.
             Assert.Equal("6,1,0,2,1", R(Draws.View(1, 0, "前尾次数"), "1"))
             ' Tail groups 1458 (008) and 1248 (010) have four digits, the rest five, none repeats.
@@ -29,10 +29,10 @@ Public Class FrontStatsATests
             Assert.Equal("0%", v(12)(4).Trim())
             ' Fourth minus second: 16 15 17 15 18 13 15 6 14 16.
             v = Draws.View(1, 0, "2/4差")
-            Assert.Equal("3,2,3,1,0", R(v, "15"))
+            Assert.Equal("3,3,3,1,0", R(v, "15"))
             Assert.Equal("2,8,0,1,1", R(v, "16"))
             ' AC values 5 4 6 2 6 5 4 3 6 6.
-            Assert.Equal("4,3,0,1,2", R(Draws.View(1, 0, "前AC值"), "6"))
+            Assert.Equal("4,3,0,2,2", R(Draws.View(1, 0, "前AC值"), "6"))
             ' Spans 34 27 28 29 27 31 23 31 24 23.
             Assert.Equal("2,6,0,1,1", R(Draws.View(1, 0, "前跨度"), "23"))
             ' Scatters 12 8 6 7 8 13 4 14 7 6.
@@ -40,15 +40,15 @@ Public Class FrontStatsATests
             ' Slants 30 (against 01 02 03 04 05) 5 4 5 3 6 5 6 5 3.
             v = Draws.View(1, 0, "前偏度")
             Assert.Equal("4,2,1,1,0", R(v, "5"))
-            Assert.Equal("1,0,9,1,0", R(v, "30"))
+            Assert.Equal("1,9,9,1,0", R(v, "30"))
             ' Sums 78 77 89 83 94 94 83 93 110 109.
             v = Draws.View(1, 0, "前区和")
             Assert.Equal("2,4,4,2,0", R(v, "94"))
-            Assert.Equal("1,9,0,0,1", R(v, "109"))
+            Assert.Equal("1,9,0,1,1", R(v, "109"))
             ' Last digits of 1st+5th: 6 3 8 3 1 3 5 9 2 5; first three: 0 5 8 8 4 5 9 7 7 7;
             ' middle three: 2 4 1 0 3 1 8 4 8 4; last three: 0 7 3 2 9 9 7 4 5 6.
-            Assert.Equal("3,1,4,1,0", R(Draws.View(1, 0, "首尾合"), "3"))
-            Assert.Equal("3,7,0,0,3", R(Draws.View(1, 0, "前3合"), "7"))
+            Assert.Equal("3,4,4,1,0", R(Draws.View(1, 0, "首尾合"), "3"))
+            Assert.Equal("3,7,0,3,3", R(Draws.View(1, 0, "前3合"), "7"))
             Assert.Equal("3,5,0,1,1", R(Draws.View(1, 0, "中3合"), "4"))
             Assert.Equal("2,4,4,2,0", R(Draws.View(1, 0, "后3合"), "9"))
             ' 006 gives 4 3 5 1 9 against 005's 4 1 4 3 9: two items repeat.
