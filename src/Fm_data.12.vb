@@ -66,8 +66,8 @@ Partial Public Class Fm_data
                 Dim NUM(4) As Integer, NUM_new(4) As Integer ' 当期各项和值(NUM)与上期各项和值(NUM_new)
                 str_q = CStr(Dgw_v.Rows(iii).Cells(1).Value)
                 Dim N As Integer = 0, NS As Integer = 0
-                ' The first row has no row above it, so NUM_new stays all zero and each item is
-                ' compared with 0. An empty row above leaves it zero the same way.
+                ' The first row has no row above it, so pp_q stays empty and no item counts as a
+                ' repeat. An empty row above leaves pp_q empty the same way.
                 If iii > 0 Then
                     '上一期
                     pp_q = CStr(Dgw_v.Rows(iii - 1).Cells(1).Value)
@@ -137,7 +137,7 @@ Partial Public Class Fm_data
                 tp_h(NUM(4)) = tp_h(NUM(4)) + 1
                 NS = 0 '本期与上期相同项的个数
                 For KK = 0 To 4 Step 1
-                    If NUM(KK) = NUM_new(KK) Then
+                    If NUM(KK) = NUM_new(KK) And pp_q <> "" Then
                         NS = NS + 1
                     End If
                 Next KK
@@ -146,7 +146,7 @@ Partial Public Class Fm_data
 
                 For KK = 2 To 6
                     Dgw_v.Rows(iii).Cells(KK).Value = NUM(KK - 2)
-                    If NUM(KK - 2) = NUM_new(KK - 2) Then
+                    If NUM(KK - 2) = NUM_new(KK - 2) And pp_q <> "" Then
                         Dgw_v.Rows(iii).Cells(KK).Style.ForeColor = Color.Red
                         Dgw_v.Rows(iii).Cells(KK).Style.Font = New Font("宋体", 9, FontStyle.Bold)
                     End If

@@ -55,7 +55,8 @@ Public Class FrontStatsATests
             v = Draws.View(1, 0, "五项重合")
             Assert.Equal("01 14 20 27 32,4,3,5,1,9,2", R(v, "2021006", 7))
             Assert.Equal("10", v(12)(1).ToString())
-            Assert.Contains("【2】  2  20%", v(12)(7))
+            ' 001 has no draw before it, so it repeats nothing.
+            Assert.Contains("【2】  1  10%", v(12)(7))
         Finally
             Draws.CloseData()
         End Try
