@@ -461,8 +461,8 @@ Partial Public Class Fm_data
 
                 For j = 1 To 12
                     If old_m(j) = 1 Then
-                        ' Maxima change only when a run ends, so a miss or streak still open after
-                        ' the last draw shows only in the current columns.
+                        ' Maxima change here only when a run ends; a miss or streak still open
+                        ' after the last draw is taken in when the rows are listed.
                         If xj_d(j) >= xj_max(j) Then
                             xj_max(j) = xj_d(j)
                         End If
@@ -487,7 +487,7 @@ Partial Public Class Fm_data
         Next iRow
 
         For j = 1 To 12
-            Dgw_v.Rows.Add(j.ToString("00"), cw(j).ToString.PadLeft(3), xj_max(j).ToString.PadLeft(3), xj_d(j).ToString.PadLeft(3), lc_max(j).ToString.PadLeft(3), lc_d(j).ToString.PadLeft(3))
+            Dgw_v.Rows.Add(j.ToString("00"), cw(j).ToString.PadLeft(3), Math.Max(xj_max(j), xj_d(j)).ToString.PadLeft(3), xj_d(j).ToString.PadLeft(3), Math.Max(lc_max(j), lc_d(j)).ToString.PadLeft(3), lc_d(j).ToString.PadLeft(3))
         Next j
 
         Bar.Value = 0
@@ -590,7 +590,7 @@ Partial Public Class Fm_data
         Next iRow
 
         For j = 0 To 9
-            Dgw_v.Rows.Add(j.ToString, cw(j).ToString.PadLeft(3), xj_max(j).ToString.PadLeft(3), xj_d(j).ToString.PadLeft(3), lc_max(j).ToString.PadLeft(3), lc_d(j).ToString.PadLeft(3))
+            Dgw_v.Rows.Add(j.ToString, cw(j).ToString.PadLeft(3), Math.Max(xj_max(j), xj_d(j)).ToString.PadLeft(3), xj_d(j).ToString.PadLeft(3), Math.Max(lc_max(j), lc_d(j)).ToString.PadLeft(3), lc_d(j).ToString.PadLeft(3))
         Next j
 
         Bar.Value = 0

@@ -63,9 +63,8 @@ Partial Public Class Fm_data
                 zong(houheshu) += 1
                 temp6(houheshu) = 1
                 ' For each value, sta1 is the longest gap, sta2 the current gap, sta3 the current
-                ' streak and sta4 the longest streak. A longest value is only updated when a run
-                ' ends, so a run still going shows in the current columns and not yet in the
-                ' longest.
+                ' streak and sta4 the longest streak. A longest value is only updated here when a
+                ' run ends; a run still going is taken in when the rows are listed.
                 For d = 3 To 23
                     If temp6(d) = 1 Then
                         If sta2(d) >= sta1(d) Then
@@ -94,9 +93,9 @@ Partial Public Class Fm_data
             ' current streak sta3.
             Dgw_v.Rows.Add(a.ToString, _
                            zong(a).ToString.PadLeft(3), _
-                           sta1(a).ToString.PadLeft(3), _
+                           Math.Max(sta1(a), sta2(a)).ToString.PadLeft(3), _
                            sta2(a).ToString.PadLeft(3), _
-                           sta4(a).ToString.PadLeft(3), _
+                           Math.Max(sta4(a), sta3(a)).ToString.PadLeft(3), _
                            sta3(a).ToString.PadLeft(3))
         Next
         Bar.Value = 0
@@ -182,9 +181,9 @@ Partial Public Class Fm_data
         For a = 1 To 11
             Dgw_v.Rows.Add(a.ToString, _
                            zong(a).ToString.PadLeft(3), _
-                           sta1(a).ToString.PadLeft(3), _
+                           Math.Max(sta1(a), sta2(a)).ToString.PadLeft(3), _
                            sta2(a).ToString.PadLeft(3), _
-                           sta4(a).ToString.PadLeft(3), _
+                           Math.Max(sta4(a), sta3(a)).ToString.PadLeft(3), _
                            sta3(a).ToString.PadLeft(3))
         Next
         Bar.Value = 0

@@ -90,21 +90,21 @@ Public Class BackViewsTests
             Dim c = V(1, "后号次数")
             Assert.Equal("01,2,5,1,1,0", J(c, 0, 0, 5))
             Assert.Equal("04,2,4,0,1,1", J(c, 3, 0, 5))
-            Assert.Equal("07,1,3,6,1,0", J(c, 6, 0, 5))
+            Assert.Equal("07,1,6,6,1,0", J(c, 6, 0, 5))
 
             c = V(1, "后尾次数")
             Assert.Equal("1,4,3,1,1,0", J(c, 1, 0, 5))
             Assert.Equal("2,4,2,2,1,0", J(c, 2, 0, 5))
             Assert.Equal("3,2,5,0,1,1", J(c, 3, 0, 5))
 
-            ' Sum 7 ends the draws twice in a row, a run not yet closed into the longest streak.
+            ' Sum 7 ends the draws twice in a row, a run still open that is the longest streak.
             c = V(1, "后区和")
-            Assert.Equal("7,2,8,0,0,2", J(c, 4, 0, 5))
-            Assert.Equal("13,3,1,5,1,0", J(c, 10, 0, 5))
+            Assert.Equal("7,2,8,0,2,2", J(c, 4, 0, 5))
+            Assert.Equal("13,3,5,5,1,0", J(c, 10, 0, 5))
 
             c = V(1, "后区跨")
             Assert.Equal("1,2,7,0,1,1", J(c, 0, 0, 5))
-            Assert.Equal("11,1,2,7,1,0", J(c, 10, 0, 5))
+            Assert.Equal("11,1,7,7,1,0", J(c, 10, 0, 5))
 
             c = V(1, "后号重现")
             Assert.Equal("0", c(9)(3))
