@@ -494,7 +494,7 @@ Partial Public Class Fm_data
 
         Dgw_v.Rows.Add("", "历史最大遗漏")
         For i = 2 To Dgw_v.ColumnCount - 1
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Value = v_max(i - 1)
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Value = Math.Max(v_max(i - 1), NO_Y(i - 1))
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Style.ForeColor = Color.Black
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Style.BackColor = Color.Khaki
         Next

@@ -205,9 +205,12 @@ Partial Public Class Fm_data
             End If
         Next
 
-        ' lshyl only takes a gap when that gap ends in a hit. A digit's ongoing gap at the latest
-        ' draw is therefore not included. It covers every draw, not just the shown window.
+        ' lshyl takes each gap that ends in a hit; a digit's gap still open at the latest draw is
+        ' taken in after setMaxyl. It covers every draw, not just the shown window.
         Call setMaxyl(lshyl)
+        For A = 0 To 9
+            lshyl(A) = Math.Max(lshyl(A), Bj2(A))
+        Next
 
         '排序不可操作
         For A = 0 To Me.Dgw_v.ColumnCount - 1
@@ -504,7 +507,7 @@ Partial Public Class Fm_data
         Next B
 
         For A = 0 To 5
-            ' Records above 154 are shown as 0.
+            ' Records above 154 are cleared to 0.
             If hyl_qz1(A) > 154 Then hyl_qz1(A) = 0
             If hyl_dz1(A) > 154 Then hyl_dz1(A) = 0
             If hyl_da1(A) > 154 Then hyl_da1(A) = 0
@@ -558,11 +561,11 @@ Partial Public Class Fm_data
 
         Me.Dgw_v.Rows.Add("", "历史最大遗漏")
         For A = 0 To 5
-            Me.Dgw_v.Rows(Me.Dgw_v.RowCount - 1).Cells(A + 2).Value = hyl_qz1(A)
-            Me.Dgw_v.Rows(Me.Dgw_v.RowCount - 1).Cells(A + 8).Value = hyl_dz1(A)
-            Me.Dgw_v.Rows(Me.Dgw_v.RowCount - 1).Cells(A + 14).Value = hyl_da1(A)
-            Me.Dgw_v.Rows(Me.Dgw_v.RowCount - 1).Cells(A + 20).Value = hyl_cd1(A)
-            Me.Dgw_v.Rows(Me.Dgw_v.RowCount - 1).Cells(A + 26).Value = hyl_ys1(A)
+            Me.Dgw_v.Rows(Me.Dgw_v.RowCount - 1).Cells(A + 2).Value = Math.Max(hyl_qz1(A), Z_qz1(A))
+            Me.Dgw_v.Rows(Me.Dgw_v.RowCount - 1).Cells(A + 8).Value = Math.Max(hyl_dz1(A), Z_dz1(A))
+            Me.Dgw_v.Rows(Me.Dgw_v.RowCount - 1).Cells(A + 14).Value = Math.Max(hyl_da1(A), z_da1(A))
+            Me.Dgw_v.Rows(Me.Dgw_v.RowCount - 1).Cells(A + 20).Value = Math.Max(hyl_cd1(A), z_cd1(A))
+            Me.Dgw_v.Rows(Me.Dgw_v.RowCount - 1).Cells(A + 26).Value = Math.Max(hyl_ys1(A), z_ys1(A))
         Next
         For A = 2 To Me.Dgw_v.ColumnCount - 1
             Me.Dgw_v.Rows(Me.Dgw_v.RowCount - 1).Cells(A).Style.ForeColor = Color.Black

@@ -165,11 +165,12 @@ Partial Public Class Fm_data
         Next
         '*************************************************************************************************
         For I = 0 To ZBMAX.Length - 1
-            ' In this view only, maxima above 358 are shown as 0. The check runs after setMaxyl
-            ' has received the array.
+            ' In this view only, maxima above 358 are cleared to 0. The check runs after setMaxyl
+            ' has received the array. The miss still open at the last draw is taken in after it.
             If ZBMAX(I) > 358 Then
                 ZBMAX(I) = 0
             End If
+            ZBMAX(I) = Math.Max(ZBMAX(I), ZBstr_Cnt(I))
         Next
         Dgw_v.Rows.Add("", "历史最大遗漏")
         Call S_setDgwData(Dgw_v, 3, 0, Color.Khaki, Color.Black, ZBMAX)
@@ -329,6 +330,9 @@ Partial Public Class Fm_data
         Call S_setDgwData(Dgw_v, 3, 0, Color.PaleGreen, Color.Black, ZbNum)
         '********************************************************************************
         Call setMaxyl(ZBMAX)
+        For J = 0 To ZBMAX.Length - 1
+            ZBMAX(J) = Math.Max(ZBMAX(J), ZBstr_Cnt(J))
+        Next
         Dgw_v.Rows.Add("", "历史最大遗漏")
         Call S_setDgwData(Dgw_v, 3, 0, Color.Khaki, Color.Black, ZBMAX)
         '************************************************************************************************************
@@ -484,7 +488,7 @@ Partial Public Class Fm_data
         '********************************************************************************
         Dgw_v.Rows.Add("", "历史最大遗漏")
         For I = 3 To Dgw_v.ColumnCount - 1
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(I).Value = ZBMAX(I + 1)
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(I).Value = Math.Max(ZBMAX(I + 1), ZBstr_Cnt(I + 1))
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(I).Style.BackColor = Color.Khaki
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(I).Style.ForeColor = Color.Black
         Next

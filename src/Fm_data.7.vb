@@ -121,7 +121,7 @@ Partial Public Class Fm_data
                 idw = KFun.F_jianqu(sBen, 0, 1)
 
                 ' The streak that ended with this hit is compared before the counter is reset. A
-                ' miss still running at the last draw never reaches imax.
+                ' miss still running at the last draw reaches imax after the loop.
                 If ihao(idw) >= imax(idw) Then imax(idw) = ihao(idw)
                 ' KW marks the hit value for the pass below. A counter that equals KW by accident
                 ' would also be reset to 0 as if it were hit.
@@ -163,6 +163,9 @@ Partial Public Class Fm_data
             End If
         Next
         Call setMaxyl(imax)
+        For k As Integer = 0 To ihao.Length - 1
+            imax(k) = Math.Max(imax(k), ihao(k))
+        Next
         Bar.Value = 0
         Bar.Visible = False
 
@@ -402,6 +405,9 @@ Partial Public Class Fm_data
         Next
 
         Call setMaxyl(imax)
+        For j = 0 To iy.Length - 1
+            imax(j) = Math.Max(imax(j), iy(j))
+        Next
         Bar.Value = 0
         Bar.Visible = False
 
@@ -591,7 +597,7 @@ Partial Public Class Fm_data
 
         Dgw_v.Rows.Add("", "历史最大遗漏")
         For i = 3 To Dgw_v.ColumnCount - 1
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Value = imax(i - 1)
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Value = Math.Max(imax(i - 1), ihao(i - 1))
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Style.BackColor = Color.Khaki
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Style.ForeColor = Color.Black
         Next

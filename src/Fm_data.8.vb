@@ -143,6 +143,9 @@ Partial Public Class Fm_data
         Next
         '----------------------------------------------------------
         Call setMaxyl(b)
+        For n = 0 To a.Length - 1
+            b(n) = Math.Max(b(n), a(n))
+        Next
 
         Me.Bar.Value = 0
         Me.Bar.Visible = False
@@ -376,7 +379,7 @@ Partial Public Class Fm_data
 
         '----------------------------------------------------------
         For m As Integer = 0 To 4
-            ' Longest gaps above 358 are reported as 0.
+            ' Longest gaps above 358 are cleared to 0.
             If r1(m) > 358 Then r1(m) = 0
             If r2(m) > 358 Then r2(m) = 0
             If r3(m) > 358 Then r3(m) = 0
@@ -440,11 +443,11 @@ Partial Public Class Fm_data
         Next
         Dgw_v.Rows.Add("", "历史最大遗漏")
         For m As Integer = 0 To 4
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(m + 3).Value = r1(m)
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(m + 8).Value = r2(m)
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(m + 13).Value = r3(m)
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(m + 18).Value = r4(m)
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(m + 23).Value = r5(m)
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(m + 3).Value = Math.Max(r1(m), a(m))
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(m + 8).Value = Math.Max(r2(m), b(m))
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(m + 13).Value = Math.Max(r3(m), c(m))
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(m + 18).Value = Math.Max(r4(m), d(m))
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(m + 23).Value = Math.Max(r5(m), e(m))
         Next
         For m As Integer = 3 To Dgw_v.ColumnCount - 1
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(m).Style.ForeColor = Color.Black

@@ -121,7 +121,7 @@ Partial Public Class Fm_data
             mmt = KFun.F_scatter(oldz, 1)
 
             ' A gap is compared with the longest so far only when it closes with a hit. The gap
-            ' still open after the last draw never enters cod_bse here.
+            ' still open after the last draw is taken in when the summary row is written.
             If verd(mmt) >= cod_bse(mmt) Then
                 cod_bse(mmt) = verd(mmt)
             End If
@@ -208,7 +208,7 @@ hhh:
         Dgw_v.Rows.Add("", "历史最大遗漏")
 
         For a = 3 To Dgw_v.ColumnCount - 1
-            Dgw_v.Rows.Item(Dgw_v.RowCount - 1).Cells(a).Value = cod_bse(a - 2)
+            Dgw_v.Rows.Item(Dgw_v.RowCount - 1).Cells(a).Value = Math.Max(cod_bse(a - 2), verd(a - 2))
             Dgw_v.Rows.Item(Dgw_v.RowCount - 1).Cells(a).Style.BackColor = Color.Khaki
             Dgw_v.Rows.Item(Dgw_v.RowCount - 1).Cells(a).Style.ForeColor = Color.Black
         Next
@@ -373,6 +373,9 @@ hhh:
         Next
 
         setMaxyl(cod_bse)
+        For b = 0 To verd.Length - 1
+            cod_bse(b) = Math.Max(cod_bse(b), verd(b))
+        Next
         Bar.Value = 0
         Bar.Visible = False
 
@@ -547,6 +550,9 @@ kkk:
         Next
 
         setMaxyl(cod_bse)
+        For b = 0 To verd.Length - 1
+            cod_bse(b) = Math.Max(cod_bse(b), verd(b))
+        Next
         Bar.Value = 0
         Bar.Visible = False
 
@@ -735,6 +741,9 @@ hhh:
         Next
 
         setMaxyl(cod_bse)
+        For b = 0 To verd.Length - 1
+            cod_bse(b) = Math.Max(cod_bse(b), verd(b))
+        Next
         Bar.Value = 0
         Bar.Visible = False
 

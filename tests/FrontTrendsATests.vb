@@ -13,7 +13,8 @@ Public Class FrontTrendsATests
 
             v = Draws.View(0, 0, "号遗漏")
             Assert.Equal({"4", "●", "3"}, {v(9)(2), v(9)(12), v(12)(8)})
-            Assert.Equal({"12", "23"}, {v(13)(2), v(13)(28)})
+            ' 02 misses its preset 1 and three draws up to 2021004, then the open six after it.
+            Assert.Equal({"12", "6", "23"}, {v(13)(2), v(13)(3), v(13)(28)})
 
             v = Draws.View(0, 0, "尾遗漏")
             Assert.Equal({"√", "5", " 12357", "×"}, {v(0)(2), v(0)(3), v(0)(4), v(4)(2)})
