@@ -164,7 +164,7 @@ Partial Public Class Fm_data
         Next
         Dgw_v.Rows.Add("", "历史最大遗漏")
         For i = 3 To Dgw_v.ColumnCount - 1
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Value = k_y_num(i - 2)
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Value = Math.Max(k_y_num(i - 2), d_q(i - 2))
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Style.BackColor = Color.Khaki
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Style.ForeColor = Color.Black
         Next
@@ -353,7 +353,7 @@ Partial Public Class Fm_data
         Next
         Dgw_v.Rows.Add("", "历史最大遗漏")
         For i = 5 To Dgw_v.ColumnCount - 1
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Value = k_y_num(i - 5)
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Value = Math.Max(k_y_num(i - 5), d_q(i - 5))
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Style.ForeColor = Color.Black
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Style.BackColor = Color.Khaki
         Next

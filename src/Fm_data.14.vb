@@ -112,9 +112,9 @@ Partial Public Class Fm_data
                 k9 = Val(Mid(slc, 1, 2))
                 k0 = Val(Mid(slc, 4, 2))
 
-                ' The peak must be read before the gap is overwritten with KW. A gap only enters
-                ' racpf or rbcpf when its number is drawn again, so a run still open at the last
-                ' row is not part of the peak.
+                ' The peak must be read before the gap is overwritten with KW. A gap enters racpf
+                ' or rbcpf here when its number is drawn again; a run still open at the last row
+                ' is taken in when the summary row is written.
                 If Not rac(k9) < racpf(k9) Then racpf(k9) = rac(k9)
                 If Not rbc(k0) < rbcpf(k0) Then rbcpf(k0) = rbc(k0)
 
@@ -188,7 +188,7 @@ Partial Public Class Fm_data
             End If
 
         Next
-        ' setMaxyl clears any peak above 154 in place, so such peaks show as 0 in the last summary
+        ' setMaxyl clears any peak above 154 in place, so such peaks count as 0 in the last summary
         ' row.
         setMaxyl(racpf)
         setMaxyl(rbcpf)
@@ -225,11 +225,11 @@ Partial Public Class Fm_data
 
         Dgw_v.Rows.Add("", "历史最大遗漏")
         For zi = 3 To 13 '----------遗漏最大值
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(zi).Value = racpf(zi - 2) '统计期开奖
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(zi).Value = Math.Max(racpf(zi - 2), rac(zi - 2)) '统计期开奖
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(zi).Style.BackColor = Color.Khaki  '当前有色 
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(zi).Style.ForeColor = Color.Black
 
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(zi + 11).Value = rbcpf(zi - 1)  '统计期开奖
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(zi + 11).Value = Math.Max(rbcpf(zi - 1), rbc(zi - 1))  '统计期开奖
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(zi + 11).Style.BackColor = Color.Khaki  '当前有色
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(zi + 11).Style.ForeColor = Color.Red
         Next
@@ -410,7 +410,7 @@ Partial Public Class Fm_data
 
         Dgw_v.Rows.Add("", "历史最大遗漏")
         For a1 = 4 To Dgw_v.ColumnCount - 1 '----------遗漏最大值
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(a1).Value = qayp(a1 - 1) '统计期开奖
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(a1).Value = Math.Max(qayp(a1 - 1), qrs(a1 - 1)) '统计期开奖
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(a1).Style.BackColor = Color.Khaki  '当前有色
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(a1).Style.ForeColor = Color.Black
         Next
@@ -587,7 +587,7 @@ Partial Public Class Fm_data
 
         Dgw_v.Rows.Add("", "历史最大遗漏")
         For a1 = 4 To Dgw_v.ColumnCount - 1 '----------遗漏最大值
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(a1).Value = qayp(a1 - 4) '统计期开奖
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(a1).Value = Math.Max(qayp(a1 - 4), qrs(a1 - 4)) '统计期开奖
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(a1).Style.BackColor = Color.Khaki  '当前有色
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(a1).Style.ForeColor = Color.Black
         Next

@@ -100,8 +100,8 @@ Partial Public Class Fm_data
                 ' The back zone is read as "NN NN", so characters 2 and 5 are the last digits; "03
                 ' 11" gives |3 - 1| = 2. The result is always 0..9 and fits q_wc.
                 Qh_wc = Math.Abs(Val(Mid(H_Hq, 2, 1)) - Val(Mid(H_Hq, 5, 1)))
-                ' The longest gap is recorded only when a value hits, just before its counter
-                ' resets, so a gap still running at the last draw never enters lss_wc.
+                ' The longest gap is recorded when a value hits, just before its counter resets;
+                ' a gap still running at the last draw is taken in when the summary row is written.
                 If q_wc(Qh_wc) >= lss_wc(Qh_wc) Then
                     lss_wc(Qh_wc) = q_wc(Qh_wc)
                 End If
@@ -187,7 +187,7 @@ Partial Public Class Fm_data
 
         Dgw_v.Rows.Add("", "历史最大遗漏")
         For I = 4 To Dgw_v.ColumnCount - 1
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(I).Value = lss_wc(I - 4)
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(I).Value = Math.Max(lss_wc(I - 4), q_wc(I - 4))
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(I).Style.BackColor = Color.Khaki
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(I).Style.ForeColor = Color.Black
         Next
@@ -364,7 +364,7 @@ Partial Public Class Fm_data
 
         Dgw_v.Rows.Add("", "历史最大遗漏")
         For I = 4 To Dgw_v.ColumnCount - 1
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(I).Value = lss_wc(I - 3)
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(I).Value = Math.Max(lss_wc(I - 3), q_wc(I - 3))
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(I).Style.BackColor = Color.Khaki
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(I).Style.ForeColor = Color.Black
         Next
@@ -537,7 +537,7 @@ Partial Public Class Fm_data
 
         Dgw_v.Rows.Add("", "历史最大遗漏")
         For I = 4 To Dgw_v.ColumnCount - 1
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(I).Value = lss_wc(I - 4)
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(I).Value = Math.Max(lss_wc(I - 4), q_wc(I - 4))
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(I).Style.BackColor = Color.Khaki
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(I).Style.ForeColor = Color.Black
         Next

@@ -245,7 +245,7 @@ Partial Public Class Fm_data
                 s_wx = KFun.F_WX(s_hq, 5, 1)
 
                 ' The max is taken before the reset, so it records the gap this hit closes. A gap
-                ' still open after the last draw is not in the max.
+                ' still open after the last draw is taken in when the summary row is written.
                 If xw_wxj(s_i(0)) >= xw_wxj_max(s_i(0)) Then
                     xw_wxj_max(s_i(0)) = xw_wxj(s_i(0))
                 End If
@@ -305,7 +305,7 @@ Partial Public Class Fm_data
                 Bar.Value = kk
             End If
         Next iRow
-        ' Maxima above the same 358 bound are reported as 0.
+        ' Maxima above the same 358 bound are cleared to 0.
         For i = 0 To 4
             If s_wxj_max(i) > 358 Then s_wxj_max(i) = 0
             If xw_wxj_max(i) > 358 Then xw_wxj_max(i) = 0
@@ -380,8 +380,8 @@ Partial Public Class Fm_data
 
         Dgw_v.Rows.Add("", "历史最大遗漏")
         For i = 0 To 4
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i + 4).Value = xw_wxj_max(i) '前区尾数五行历史最大遗漏
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i + 9).Value = s_wxj_max(i) '后区五行历史最大遗漏
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i + 4).Value = Math.Max(xw_wxj_max(i), xw_wxj(i)) '前区尾数五行历史最大遗漏
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i + 9).Value = Math.Max(s_wxj_max(i), s_wxj(i)) '后区五行历史最大遗漏
         Next i
         For i = 3 To Dgw_v.ColumnCount - 1
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Style.ForeColor = Color.Black

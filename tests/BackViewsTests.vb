@@ -28,46 +28,46 @@ Public Class BackViewsTests
 
             c = V(0, "后号遗漏")
             Assert.Equal("1,4,●,●,2,1,6,3,5,4,3,2", J(c, 9, 3, 14))
-            Assert.Equal("5,4,14,20,7,6,4,6,13,8,21,9", J(c, -1, 3, 14))
+            Assert.Equal("5,4,14,20,7,6,6,6,13,8,21,9", J(c, -1, 3, 14))
 
             ' Tail digits 0-9: the numbered row names them as the headers do, and the longest miss
-            ' of 7 is the three draws before 03 07, not its open run.
+            ' of 7 is its open run of six draws since 03 07, not the three before.
             c = V(0, "后尾遗漏")
             Assert.Equal("2,34", J(c, 9, 3, 4))
             Assert.Equal("0,1,2,3,4,5,6,7,8,9", J(c, -3, 5, 14))
             Assert.Equal("1,4,4,2,2,2,2,1,1,1", J(c, -2, 5, 14))
-            Assert.Equal("5,3,2,5,5,5,6,3,6,6", J(c, -1, 5, 14))
+            Assert.Equal("5,3,2,5,5,5,6,6,6,6", J(c, -1, 5, 14))
 
             c = V(0, "定位开奖")
             Assert.Equal("2,2,2,1,2,0,0,1,0,0,0,0,0,1,0,2,1,0,1,1,2,2", J(c, -1, 3, 24))
 
             c = V(0, "定位遗漏")
             Assert.Equal("1,4,●,5,2,10,10,3,10,10,10,10,10,●,10,1,6,10,5,4,3,2", J(c, 9, 3, 24))
-            Assert.Equal("5,4,5,4,5,0,0,6,0,0,0,0,0,9,0,6,3,0,4,5,5,4", J(c, -1, 3, 24))
+            Assert.Equal("5,4,5,5,5,10,10,6,10,10,10,10,10,9,10,6,6,10,5,5,5,4", J(c, -1, 3, 24))
 
             c = V(0, "和值")
             Assert.Equal("7", c(9)(3))
             Assert.Equal("2,0,0,1,1,1,3", J(c, -2, 8, 14))
-            Assert.Equal("8,0,0,3,1,5,1,0,0,0,7,0,6", J(c, -1, 8, 20))
+            Assert.Equal("8,10,10,6,8,5,5,10,10,10,7,10,6", J(c, -1, 8, 20))
 
             c = V(0, "合值")
             Assert.Equal("1,1,1,3,0,0,0,3,0,1", J(c, -2, 4, 13))
-            Assert.Equal("3,1,5,1,0,0,0,7,0,6", J(c, -1, 4, 13))
+            Assert.Equal("6,8,5,5,10,10,10,7,10,6", J(c, -1, 4, 13))
 
             c = V(0, "尾差")
             Assert.Equal("4", c(3)(3))
             Assert.Equal("0,4,1,1,1,2,0,1,0,0", J(c, -2, 4, 13))
-            Assert.Equal("0,6,5,7,3,4,0,6,0,0", J(c, -1, 4, 13))
+            Assert.Equal("10,6,5,7,6,4,10,6,10,10", J(c, -1, 4, 13))
 
             c = V(0, "后区跨度")
             Assert.Equal("11", c(2)(3))
             Assert.Equal("2,0,1,1,2,0,1,1,1,0,1", J(c, -2, 4, 14))
-            Assert.Equal("7,0,6,3,4,0,7,5,0,0,2", J(c, -1, 4, 14))
+            Assert.Equal("7,10,6,6,4,10,7,5,9,10,7", J(c, -1, 4, 14))
 
             c = V(0, "后区边距")
             Assert.Equal("10", c(1)(3))
             Assert.Equal("1,0,1,1,1,0,2,1,1,0,2", J(c, -2, 4, 14))
-            Assert.Equal("2,0,0,5,7,0,4,3,6,0,7", J(c, -1, 4, 14))
+            Assert.Equal("7,10,9,5,7,10,4,6,6,10,7", J(c, -1, 4, 14))
 
             ' 08 11: big and big, even and odd, composite and prime, remainders 2 and 2.
             c = V(0, "后区形态")
@@ -77,7 +77,7 @@ Public Class BackViewsTests
             Assert.Equal("木木", c(9)(3))
             Assert.Equal("10,●,1,10,2,4,●,2,1,3", J(c, 9, 4, 13))
             Assert.Equal("0,3,2,0,5,2,1,2,3,2", J(c, -2, 4, 13))
-            Assert.Equal("0,4,5,0,3,4,9,4,4,5", J(c, -1, 4, 13))
+            Assert.Equal("10,4,5,10,3,4,9,4,4,5", J(c, -1, 4, 13))
         Finally
             Draws.CloseData()
         End Try
