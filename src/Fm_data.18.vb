@@ -423,10 +423,10 @@ Partial Public Class Fm_data
 
                 Dgw_v.Rows.Add(chk_str1, str_sy)
 
-                ' n = 1, 3 ... 11 maps to rules 0..5 over the drawn rows. Each mark ends the
-                ' opposite run, and a best run is recorded when it is ended that way; the runs
-                ' still open are taken in when the best runs are shown.
                 If Dgw_d.Rows(i).Cells(1).Value.ToString <> Nothing Then
+                    ' n = 1, 3 ... 11 maps to rules 0..5 over the drawn rows. Each mark ends the
+                    ' opposite run, and a best run is recorded when it is ended that way; the runs
+                    ' still open are taken in when the best runs are shown.
                     For n = 1 To chk_result.Length - 1 Step 2
                         jk_hang = (n + 1) / 2 - 1
                         If chk_result(n) = "×" Then
@@ -440,8 +440,6 @@ Partial Public Class Fm_data
 
                         End If
                     Next
-                End If
-                If Dgw_d.Rows(i).Cells(1).Value.ToString <> Nothing Then
 
                     chuxiansite1 = chuxiansite1 + 1
 

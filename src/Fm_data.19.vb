@@ -124,6 +124,8 @@ Partial Public Class Fm_data
                 '*******************************************************************************************************************************************
                 If KJHSDAKW = 1 Then
                     Dgw_v.Rows.Add(S_QH, S_qu)
+                    ' An undrawn row gets the predictions with "?" as its verdict and is not
+                    ' counted in C_ok.
                     If Dgw_d.Rows(S_Row).Cells(1).Value.ToString <> Nothing Then
                         For S_Col = 1 To K_g.Length - 1 Step 2
                             ' Maps verdict index 1, 3, ..., 13 to slot 0 to 6.
@@ -135,10 +137,6 @@ Partial Public Class Fm_data
                                 S_ck(MS_col) = 0 : S_Lx(MS_col) = S_Lx(MS_col) + 1
                             End If
                         Next
-                    End If
-                    ' An undrawn row gets the predictions with "?" as its verdict and is not
-                    ' counted in C_ok.
-                    If Dgw_d.Rows(S_Row).Cells(1).Value.ToString <> Nothing Then
                         C_ok += 1 '正确期数 
                         For S_Col = 2 To Dgw_v.ColumnCount - 1
                             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(S_Col).Value = K_g(S_Col - 2)

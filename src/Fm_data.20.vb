@@ -241,10 +241,13 @@ Partial Public Class Fm_data
                 If KJHSDAKW = 1 Then
 
                     Dgw_v.Rows.Add(Q, r)
-                    ' X maps verdict slots 1, 3, 5, 7 to checks 0-3. Z and S are the current right
-                    ' and wrong runs of the drawn rows. B1 and S1 keep their longest, taken when the
-                    ' opposite verdict ends a run; the runs still open are taken in when shown.
+                    ' Only rows with a result get the hot count and real verdicts. The pending row
+                    ' shows predictions with "?" marks.
                     If Dgw_d.Rows(N1).Cells(1).Value.ToString <> vbNullString Then
+                        ' X maps verdict slots 1, 3, 5, 7 to checks 0-3. Z and S are the current
+                        ' right and wrong runs of the drawn rows. B1 and S1 keep their longest, taken
+                        ' when the opposite verdict ends a run; the runs still open are taken in when
+                        ' shown.
                         For N = 1 To z33.Length - 1 Step 2
                             X = (N + 1) / 2 - 1
                             If z33(N) = "×" Then
@@ -257,11 +260,6 @@ Partial Public Class Fm_data
                                 Z(X) = Z(X) + 1
                             End If
                         Next
-                    End If
-
-                    ' Only rows with a result get the hot count and real verdicts. The pending row
-                    ' shows predictions with "?" marks.
-                    If Dgw_d.Rows(N1).Cells(1).Value.ToString <> vbNullString Then
                         D1 = D1 + 1
                         Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(Dgw_v.ColumnCount - 1).Value = K2
                         For N = 2 To Dgw_v.ColumnCount - 2

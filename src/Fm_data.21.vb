@@ -446,10 +446,10 @@ Partial Public Class Fm_data
                 End If
                 '---------------------------
                 Dgw_v.Rows.Add(SN, SX)   '填充内容
-                ' sp and lc_t hold the current runs of right and wrong over the drawn rows. hm_i
-                ' and js_i keep the longest runs. A longest run is recorded when the opposite
-                ' outcome ends it; the runs still open at the end are taken in when it is shown.
                 If Dgw_d.Rows(n).Cells(1).Value.ToString <> Nothing Then
+                    ' sp and lc_t hold the current runs of right and wrong over the drawn rows. hm_i
+                    ' and js_i keep the longest runs. A longest run is recorded when the opposite
+                    ' outcome ends it; the runs still open at the end are taken in when it is shown.
                     For k = 0 To TF_z.Length - 1     '判断排除项与计数
                         If TF_z(k) = "×" Then
                             JS1 = JS1 + 1 '当期错误
@@ -466,9 +466,7 @@ Partial Public Class Fm_data
                             sp(k) = sp(k) + 1     '连续正确次数
                         End If
                     Next k
-                End If
-                '-------------------------------------------
-                If Dgw_d.Rows(n).Cells(1).Value.ToString <> Nothing Then
+                    '-------------------------------------------
                     JS3 = JS3 + 1  '当期正确
                     For k = 2 To Dgw_v.ColumnCount - 2
                         Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(k).Value = TF_z(k - 2)

@@ -297,9 +297,6 @@ Partial Public Class Fm_data
 
                         End If
                     Next
-                End If
-
-                If Dgw_d.Rows(i).Cells(1).Value.ToString <> Nothing Then
                     smax += 1
                     For ii = 3 To Dgw_v.ColumnCount - 1
                         Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(ii).Value = yc(ii - 3)

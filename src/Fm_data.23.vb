@@ -185,8 +185,8 @@ Partial Public Class Fm_data
                 If Me.KJHSDAKW = 1 Then
                     Dgw_v.Rows.Add(qh_, hq, lNN_tun)
                     Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(Dgw_v.ColumnCount - 1).Value = coutN_Y
-                    '-------------------------------------- v
                     If Me.Dgw_d.Rows(i).Cells(1).Value.ToString <> Nothing Then
+                        '-------------------------------------- v
                         For s = 1 To str_YZ.Length - 1 Step 2
                             ' Maps check slot s = 1, 3, 5, 7, 9 to streak index 0 to 4; s + 1 is even,
                             ' so the division is exact.
@@ -209,10 +209,7 @@ Partial Public Class Fm_data
                                 hNmYN(j_r) += 1
                             End If
                         Next
-                    End If
-                    '-------------------------------------- ^
-
-                    If Me.Dgw_d.Rows(i).Cells(1).Value.ToString <> Nothing Then
+                        '-------------------------------------- ^
                         coutNN_Y += 1 : H_hit(coutN_Y) += 1
                         For s = 3 To Me.Dgw_v.ColumnCount - 2 Step 1
                             Me.Dgw_v.Rows(Me.Dgw_v.RowCount - 1).Cells(s).Value = str_YZ(s - 3)

@@ -194,10 +194,11 @@ Partial Public Class Fm_data
                 If f_q = 0 Then aa(9) = "×" Else aa(9) = "√"
 
                 Dgw_v.Rows.Add(ji, sh, hj)
-                ' bb and bl hold the current miss and hit runs of the drawn rows; their maxima are
-                ' updated when the opposite result ends a run, and the runs still open at the last
-                ' drawn row are taken in when the maxima are shown.
+                ' Only drawn rows get marks and a total, and count towards q_t and sa.
                 If Dgw_d.Rows(i).Cells(1).Value.ToString <> Nothing Then
+                    ' bb and bl hold the current miss and hit runs of the drawn rows; their maxima
+                    ' are updated when the opposite result ends a run, and the runs still open at
+                    ' the last drawn row are taken in when the maxima are shown.
                     For kk = 0 To aa.Length - 1
                         If aa(kk) = "×" Then
                             tm += 1
@@ -210,9 +211,6 @@ Partial Public Class Fm_data
                             bl(kk) += 1  '为阐正确进行计数
                         End If
                     Next
-                End If
-                ' Only drawn rows get marks and a total, and count towards q_t and sa.
-                If Dgw_d.Rows(i).Cells(1).Value.ToString <> Nothing Then
                     q_t += 1 ' 为统计正确进行计数
                     For ii = 3 To Dgw_v.ColumnCount - 2
                         Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(ii).Value = aa(ii - 3)
