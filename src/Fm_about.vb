@@ -20,7 +20,7 @@ Public Class Fm_about
         Pbox_about.Select()
     End Sub
 
-    Private Sub Link_email_LinkClicked_1(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles Link_email.LinkClicked
+    Private Sub Link_email_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles Link_email.LinkClicked
         Dim mail As String = "mailto:support@lotterysoft.example" '不要漏了mailto:
         System.Diagnostics.Process.Start("xdg-open", mail)
     End Sub

@@ -125,7 +125,7 @@ Partial Public Class Fm_data
     ''' <summary>
     ''' On a period change, the view named in the status label is redrawn.
     ''' </summary>
-    Private Sub ComboBox4_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cmb_d_q.SelectedIndexChanged
+    Private Sub Cmb_d_q_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cmb_d_q.SelectedIndexChanged
         S_dataSource()
         Dim expect As String = ""
         ' Mid is 1-based, so starting at 4 skips "当前:". A length past the end is allowed and

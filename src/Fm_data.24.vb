@@ -84,12 +84,12 @@ Partial Public Class Fm_data
         Next
         ' q is how many recent draws to test: 50 by default, every drawn row for "全部", otherwise
         ' the number typed.
-        If cmb_d_q.Text = Nothing Or cmb_d_q.Text = "-----" Then
+        If Cmb_d_q.Text = Nothing Or Cmb_d_q.Text = "-----" Then
             q = 50
-        ElseIf cmb_d_q.Text = "全部" Then
+        ElseIf Cmb_d_q.Text = "全部" Then
             q = cou
         Else
-            q = Val(cmb_d_q.Text)
+            q = Val(Cmb_d_q.Text)
         End If
 
         Bar.Value = 0

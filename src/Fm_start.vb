@@ -5,7 +5,7 @@ Public Class Fm_start
     Public Softversion As String = "8.95" 'ASMF_注册_版本号
     Dim p2 As String = Application.StartupPath & "\talrania.mdb"
 
-    Private Sub Fm_b_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Fm_start_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Me.SetStyle(ControlStyles.DoubleBuffer, True)
         Me.SetStyle(ControlStyles.UserPaint, True)
