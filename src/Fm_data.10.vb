@@ -205,9 +205,7 @@ Partial Public Class Fm_data
         Next
         ' Sorting happens after the repeat counts and before the footer rows are added, so the
         ' footer stays at the bottom.
-        Dim fs As System.ComponentModel.ListSortDirection = _
-System.ComponentModel.ListSortDirection.Ascending
-        Dgw_v.Sort(Dgw_v.Columns(0), fs)
+        Dgw_v.Sort(Dgw_v.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
         ' A label row and then a row repeating the combination headers are appended under the data
         ' for reading at the bottom.
         Dgw_v.Rows.Add("开奖期") : Dgw_v.Rows.Add()

@@ -167,12 +167,10 @@ Partial Public Class Fm_data
             Dgw_v.Columns(iii).SortMode = DataGridViewColumnSortMode.NotSortable
             Dgw_v.Columns(iii).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         Next
-        Dim sortDirection As System.ComponentModel.ListSortDirection = _
-System.ComponentModel.ListSortDirection.Ascending
         ' Sorting happens only after every row has been compared with the row above it, so
         ' "previous draw" means the row order as loaded, not the sorted order. The summary rows
         ' are added after the sort so they stay at the bottom.
-        Me.Dgw_v.Sort(Dgw_v.Columns(0), sortDirection)
+        Me.Dgw_v.Sort(Dgw_v.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
 
         '=====================================================
         Dgw_v.Rows.Add("开奖期")

@@ -143,9 +143,8 @@ Partial Public Class Fm_data
             Dgw_v.Columns(i).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         Next
 
-        Dim direction As System.ComponentModel.ListSortDirection = ComponentModel.ListSortDirection.Ascending
         ' Sorts before the summary rows are added, so that they stay at the bottom.
-        Dgw_v.Sort(Dgw_v.Columns(0), direction)
+        Dgw_v.Sort(Dgw_v.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
 
         '统计
         Dgw_v.Rows.Add("开奖期", "【点击可模拟】")
@@ -322,8 +321,7 @@ Partial Public Class Fm_data
             Dgw_v.Columns(i).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         Next
 
-        Dim direction As System.ComponentModel.ListSortDirection = ComponentModel.ListSortDirection.Ascending
-        Dgw_v.Sort(Dgw_v.Columns(0), direction)
+        Dgw_v.Sort(Dgw_v.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
 
         '统计
         s_q = ""
@@ -422,9 +420,8 @@ Partial Public Class Fm_data
             Dgw_v.Columns(i).SortMode = DataGridViewColumnSortMode.NotSortable
         Next
 
-        Dim direction As System.ComponentModel.ListSortDirection = ComponentModel.ListSortDirection.Ascending
         ' The grid is still empty at this point, so this sort does not reorder any draw rows.
-        Dgw_v.Sort(Dgw_v.Columns(0), direction)
+        Dgw_v.Sort(Dgw_v.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
 
         For i = 0 To Dgw_d.RowCount - 1
             If Dgw_d.Rows(i).Cells(1).Value.ToString <> "" Then d_q_count = d_q_count + 1

@@ -64,9 +64,7 @@ Partial Public Class Fm_data
         For zi = 0 To Dgw_v.ColumnCount - 1
             Dgw_v.Columns(zi).SortMode = DataGridViewColumnSortMode.NotSortable
         Next
-        Dim aa As System.ComponentModel.ListSortDirection
-        aa = ListSortDirection.Ascending
-        Dgw_v.Sort(Dgw_v.Columns(0), aa) '根据第1列升序排序
+        Dgw_v.Sort(Dgw_v.Columns(0), ListSortDirection.Ascending) '根据第1列升序排序
 
         '-------------------------------------下面开始源地址数据的单位历史遗漏----------------------------------
         For zi = 0 To Dgw_d.RowCount - 1     '--------设置值
@@ -385,11 +383,9 @@ Partial Public Class Fm_data
         For a1 = 0 To Dgw_v.ColumnCount - 1
             Dgw_v.Columns(a1).SortMode = DataGridViewColumnSortMode.NotSortable '防止点击标头排序
         Next
-        Dim aa As System.ComponentModel.ListSortDirection
-        aa = ListSortDirection.Ascending
         ' Sorting by the issue column runs before the summary rows are added, so those rows stay
         ' below the data rows.
-        Dgw_v.Sort(Dgw_v.Columns(0), aa) '根据第1列升序排序
+        Dgw_v.Sort(Dgw_v.Columns(0), ListSortDirection.Ascending) '根据第1列升序排序
 
 
         '-----------------
@@ -562,11 +558,9 @@ Partial Public Class Fm_data
         For a1 = 0 To Dgw_v.ColumnCount - 1
             Dgw_v.Columns(a1).SortMode = DataGridViewColumnSortMode.NotSortable '防止点击标头排序
         Next
-        Dim aa As System.ComponentModel.ListSortDirection
-        aa = ListSortDirection.Ascending
         ' Sorting by the issue column runs before the summary rows are added, so those rows stay
         ' at the bottom.
-        Dgw_v.Sort(Dgw_v.Columns(0), aa) '根据第1列升序排序
+        Dgw_v.Sort(Dgw_v.Columns(0), ListSortDirection.Ascending) '根据第1列升序排序
 
 
         '-----------------

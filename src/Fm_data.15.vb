@@ -163,10 +163,9 @@ Partial Public Class Fm_data
             Dgw_v.Columns(I).SortMode = DataGridViewColumnSortMode.NotSortable
         Next
 
-        Dim DgSort As ComponentModel.ListSortDirection = ComponentModel.ListSortDirection.Ascending
         ' Sorting by draw number happens before the footer rows are added, so those rows stay
         ' last.
-        Dgw_v.Sort(Dgw_v.Columns(0), DgSort)
+        Dgw_v.Sort(Dgw_v.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
         Dgw_v.Rows.Add("开奖期", "【点击可模拟】")
         Dgw_v.Rows.Add()
 
@@ -343,8 +342,7 @@ Partial Public Class Fm_data
             Dgw_v.Columns(I).SortMode = DataGridViewColumnSortMode.NotSortable
         Next
 
-        Dim DgSort As ComponentModel.ListSortDirection = ComponentModel.ListSortDirection.Ascending
-        Dgw_v.Sort(Dgw_v.Columns(0), DgSort)
+        Dgw_v.Sort(Dgw_v.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
         Dgw_v.Rows.Add("开奖期", "【点击可模拟】")
         Dgw_v.Rows.Add()
 
@@ -517,8 +515,7 @@ Partial Public Class Fm_data
             Dgw_v.Columns(I).SortMode = DataGridViewColumnSortMode.NotSortable
         Next
 
-        Dim DgSort As ComponentModel.ListSortDirection = ComponentModel.ListSortDirection.Ascending
-        Dgw_v.Sort(Dgw_v.Columns(0), DgSort)
+        Dgw_v.Sort(Dgw_v.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
         Dgw_v.Rows.Add("开奖期", "【点击可模拟】")
         Dgw_v.Rows.Add()
 

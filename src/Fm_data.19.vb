@@ -15,7 +15,6 @@ Partial Public Class Fm_data
         Dim S_Y_LxA(15) As DataGridViewTextBoxColumn
         Dim g_name() As String
         Dim S_QH, S_qu, S_haoma, S_j_haoma, S_hb_haoma As String
-        Dim SortType As ListSortDirection
         Dim S_Lx, S_Yz, S_ck, S_Lzx, S_Ltx As Integer()
         '上一行停止处，开始行
         S_end = Dgw_d.RowCount - 1
@@ -50,8 +49,7 @@ Partial Public Class Fm_data
         For S_Col = 0 To Dgw_v.ColumnCount - 1
             Dgw_v.Columns(S_Col).SortMode = DataGridViewColumnSortMode.NotSortable
         Next
-        SortType = DirectCast(System.ComponentModel.ListSortDirection.Ascending, ListSortDirection)
-        Dgw_v.Sort(Dgw_v.Columns(0), SortType)
+        Dgw_v.Sort(Dgw_v.Columns(0), ListSortDirection.Ascending)
         '*********************************************************** 总期数 
         For S_Row = 0 To Dgw_d.RowCount - 1
             If Dgw_d.Rows(S_Row).Cells(1).Value.ToString <> Nothing Then ZH_i += 1

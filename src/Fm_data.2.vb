@@ -256,7 +256,6 @@ Partial Public Class Fm_data
         Dim xy, n, m, k As Integer
         n = 0 : k = 0
         Dim dgcol(colu) As DataGridViewTextBoxColumn
-        Dim direc As System.ComponentModel.ListSortDirection
         For xy = 0 To dgcol.Length - 1
             dgcol(xy) = New DataGridViewTextBoxColumn()
             Dgw_v.Columns.Add(dgcol(xy))
@@ -321,10 +320,9 @@ Partial Public Class Fm_data
             Dgw_v.Columns(xy).SortMode = DataGridViewColumnSortMode.NotSortable
             Dgw_v.Columns(xy).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         Next
-        direc = System.ComponentModel.ListSortDirection.Ascending
         ' Cell values are strings, so the order is textual. Issue numbers of equal length still
         ' come out in numeric order.
-        Dgw_v.Sort(Dgw_v.Columns(0), direc)
+        Dgw_v.Sort(Dgw_v.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
 
     End Sub
 

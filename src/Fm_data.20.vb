@@ -96,8 +96,7 @@ Partial Public Class Fm_data
         For N = 0 To Dgw_v.ColumnCount - 1
             Dgw_v.Columns(N).SortMode = DataGridViewColumnSortMode.NotSortable
         Next
-        Dim SortOrder As ComponentModel.ListSortDirection = ComponentModel.ListSortDirection.Ascending
-        Dgw_v.Sort(Dgw_v.Columns(0), SortOrder)
+        Dgw_v.Sort(Dgw_v.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
         ' kj counts the rows that have a result. It is the basis for taking the last k draws.
         For N = 0 To Dgw_d.RowCount - 1
             If Dgw_d.Rows(N).Cells(1).Value.ToString <> vbNullString Then kj = kj + 1

@@ -88,9 +88,7 @@ Partial Public Class Fm_data
             Dgw_v.Columns(n).SortMode = DataGridViewColumnSortMode.NotSortable
         Next n
         '-------------
-        Dim sortdir As ListSortDirection
-        sortdir = ListSortDirection.Ascending
-        Dgw_v.Sort(Dgw_v.Columns(0), sortdir) '排序
+        Dgw_v.Sort(Dgw_v.Columns(0), ListSortDirection.Ascending) '排序
         '---------有效期数
         For n = 0 To Dgw_d.RowCount - 1
             ' A ToString compared with Nothing tests for non-empty text, so qs counts only rows

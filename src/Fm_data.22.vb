@@ -203,8 +203,7 @@ Partial Public Class Fm_data
         For i = 0 To Dgw_v.ColumnCount - 1
             Dgw_v.Columns(i).SortMode = DataGridViewColumnSortMode.NotSortable
         Next
-        Dim soso As ComponentModel.ListSortDirection = ComponentModel.ListSortDirection.Ascending
-        Dgw_v.Sort(Dgw_v.Columns(0), soso)
+        Dgw_v.Sort(Dgw_v.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
         For i = 0 To Dgw_d.RowCount - 1
             If Dgw_d.Rows(i).Cells(1).Value.ToString <> Nothing Then iyic += 1
         Next

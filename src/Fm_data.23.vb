@@ -82,8 +82,7 @@ Partial Public Class Fm_data
         Next
 
         '排序
-        Dim lstDirect As System.ComponentModel.ListSortDirection = System.ComponentModel.ListSortDirection.Ascending
-        Me.Dgw_v.Sort(Me.Dgw_v.Columns(0), lstDirect)
+        Me.Dgw_v.Sort(Me.Dgw_v.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
 
         For i = 0 To Me.Dgw_d.RowCount - 1
             If Me.Dgw_d.Rows(i).Cells(1).Value.ToString <> Nothing Then

@@ -76,8 +76,7 @@ Partial Public Class Fm_data
         For i = 0 To Dgw_v.ColumnCount - 1
             Dgw_v.Columns(i).SortMode = DataGridViewColumnSortMode.NotSortable
         Next
-        Dim sortD As System.ComponentModel.ListSortDirection = System.ComponentModel.ListSortDirection.Ascending
-        Dgw_v.Sort(Dgw_v.Columns(0), sortD)
+        Dgw_v.Sort(Dgw_v.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
         '----
         For i = 0 To Dgw_d.RowCount - 1
             If Dgw_d.Rows(i).Cells(1).Value.ToString <> Nothing Then cou += 1

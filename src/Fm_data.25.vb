@@ -14,7 +14,6 @@ Partial Public Class Fm_data
         Dim ArM() As Integer	'统计不符合的个数
         Dim Wc1, Rdszlh, Wc3, Wc4, Wc5, Wc6, Wc7, Wc8, vok_s As String
         Dim Dd_v As DataGridViewTextBoxColumn()
-        Dim d_sd As ListSortDirection
 
         Dgw_v.RowCount = 0
         Dgw_v.ColumnCount = 0 '清
@@ -48,8 +47,7 @@ Partial Public Class Fm_data
         For i = 0 To Dgw_v.ColumnCount - 1
             Dgw_v.Columns(i).SortMode = DataGridViewColumnSortMode.NotSortable
         Next                                            '全设为不能排序
-        d_sd = System.ComponentModel.ListSortDirection.Ascending        '设置排序
-        Dgw_v.Sort(Dgw_v.Columns(0), d_sd)              '按第1列
+        Dgw_v.Sort(Dgw_v.Columns(0), ListSortDirection.Ascending)              '设置排序,按第1列
 
         For i = 0 To Dgw_d.RowCount - 1
             If Dgw_d.Rows(i).Cells(1).Value.ToString <> Nothing Then

@@ -77,8 +77,7 @@ Partial Public Class Fm_data
             Dgw_v.Columns(i).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         Next
 
-        Dim direction As System.ComponentModel.ListSortDirection = ComponentModel.ListSortDirection.Ascending
-        Dgw_v.Sort(Dgw_v.Columns(0), direction)
+        Dgw_v.Sort(Dgw_v.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
 
     End Sub
     Private Sub Dgw_v_CellClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Dgw_v.CellClick
@@ -475,8 +474,7 @@ Partial Public Class Fm_data
 
         ' Sorting must come before the footer rows are added, or they would be sorted in among the
         ' draws.
-        Dim direction As System.ComponentModel.ListSortDirection = ComponentModel.ListSortDirection.Ascending
-        Dgw_v.Sort(Dgw_v.Columns(0), direction)
+        Dgw_v.Sort(Dgw_v.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
 
         Dgw_v.Rows.Add("开奖期", "【点击可模拟】") '加入两行显示号码出现次数
         Dgw_v.Rows.Add("统计期", v_r_count)

@@ -217,10 +217,9 @@ Partial Public Class Fm_data
             Me.Dgw_v.Columns(A).SortMode = DataGridViewColumnSortMode.NotSortable
             Me.Dgw_v.Columns(A).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         Next
-        Dim sortDirection As ListSortDirection = ListSortDirection.Ascending
         ' The sort is programmatic, so it works on NotSortable columns. It runs before the summary
         ' rows are appended, so those stay at the bottom.
-        Me.Dgw_v.Sort(Me.Dgw_v.Columns(0), sortDirection)
+        Me.Dgw_v.Sort(Me.Dgw_v.Columns(0), ListSortDirection.Ascending)
 
         For B = 0 To Me.Dgw_v.RowCount - 1
             If Me.Dgw_v.Rows(B).Cells(2).Value.ToString = "√" Then
@@ -333,8 +332,7 @@ Partial Public Class Fm_data
         For A = 0 To Me.Dgw_v.ColumnCount - 1
             Me.Dgw_v.Columns(A).SortMode = DataGridViewColumnSortMode.NotSortable
         Next
-        Dim sortDirection As ListSortDirection = ListSortDirection.Ascending
-        Me.Dgw_v.Sort(Me.Dgw_v.Columns(0), sortDirection)
+        Me.Dgw_v.Sort(Me.Dgw_v.Columns(0), ListSortDirection.Ascending)
 
         For B = 0 To Me.Dgw_d.RowCount - 1
             If Me.Dgw_d.Rows(B).Cells(1).Value.ToString <> "" Then

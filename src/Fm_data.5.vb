@@ -16,7 +16,6 @@ Partial Public Class Fm_data
         Dim ZBMAX()   As Integer                            '历史统计遗漏数组
         Dim ZbNum()     As Integer                          '中奖号码中的位置
         Dim strQihao, strKjhz                     As String
-        Dim AXB     As ListSortDirection
         '************************************************************************************************************
 
         Dgw_v.RowCount = 0                                          '重新刷新
@@ -144,9 +143,8 @@ Partial Public Class Fm_data
             Dgw_v.Columns(I).SortMode = DataGridViewColumnSortMode.NotSortable
             Dgw_v.Columns(I).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter '表格内容文本居中
         Next
-        AXB = ListSortDirection.Ascending
         ' Sort before the summary rows are added, so those rows stay at the bottom.
-        Dgw_v.Sort(Dgw_v.Columns(0), AXB)
+        Dgw_v.Sort(Dgw_v.Columns(0), ListSortDirection.Ascending)
         Dgw_v.Rows.Add("开奖期", "【点击可模拟】")
         Dgw_v.Rows.Add("统计期数", ZhongJlocCnt)
         For I = 3 To Dgw_v.ColumnCount - 1
@@ -200,7 +198,6 @@ Partial Public Class Fm_data
         Dim ZBMAX()                                             As Integer                               '历史统计遗漏数组
         Dim ZbNum()                                             As Integer                                   '中奖号码中的位置
         Dim strQihao, strKjhz                                   As String
-        Dim AXB                                                 As ListSortDirection
         '************************************************************************************************************
 
         Dgw_v.RowCount = 0                                      '重新刷新
@@ -317,8 +314,7 @@ Partial Public Class Fm_data
             Dgw_v.Columns(I).SortMode = DataGridViewColumnSortMode.NotSortable
             Dgw_v.Columns(I).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter '表格内容文本居中
         Next
-        AXB = ListSortDirection.Ascending
-        Dgw_v.Sort(Dgw_v.Columns(0), AXB)
+        Dgw_v.Sort(Dgw_v.Columns(0), ListSortDirection.Ascending)
         Dgw_v.Rows.Add("开奖期", "【点击可模拟】")
         Dgw_v.Rows.Add("统计期数", ZhongJlocCnt)
         For I = 3 To Dgw_v.ColumnCount - 1
@@ -356,7 +352,6 @@ Partial Public Class Fm_data
         Dim ZBMAX()                                             As Integer                                  '历史统计遗漏数组
         Dim ZbNum()                                             As Integer                                  '中奖号码中的位置
         Dim strQihao, strKjhz, KJhzStr                          As String
-        Dim AXB                                                 As ListSortDirection
         '************************************************************************************************************
         Dgw_v.RowCount = 0                          '重新刷新
         Dgw_v.ColumnCount = 0                       '重新刷新
@@ -468,8 +463,7 @@ Partial Public Class Fm_data
         For I = 0 To Dgw_v.ColumnCount - 1                                  '给DataGridView加排列排序功能
             Dgw_v.Columns(I).SortMode = DataGridViewColumnSortMode.NotSortable
         Next
-        AXB = ListSortDirection.Ascending
-        Dgw_v.Sort(Dgw_v.Columns(0), AXB)
+        Dgw_v.Sort(Dgw_v.Columns(0), ListSortDirection.Ascending)
         Dgw_v.Rows.Add("开奖期", "【点击可模拟】")
         ' The issue and result cells stay blank. This row only repeats the span headers above the
         ' totals.

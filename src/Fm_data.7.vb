@@ -29,7 +29,6 @@ Partial Public Class Fm_data
         Dim sHao As String
         Dim sBen As String
         Dim sBenOld As String
-        Dim sort As System.ComponentModel.ListSortDirection
 
         Dgw_v.RowCount = 0
         Dgw_v.ColumnCount = 0
@@ -174,8 +173,7 @@ Partial Public Class Fm_data
         Next
 
         ' Sorting happens before the summary rows are added, so those rows stay at the bottom.
-        sort = System.ComponentModel.ListSortDirection.Ascending
-        Dgw_v.Sort(Dgw_v.Columns(0), sort)
+        Dgw_v.Sort(Dgw_v.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
 
         Dgw_v.Rows.Add("开奖期", "【点击可模拟】")
         Dgw_v.Rows.Add()
@@ -216,7 +214,6 @@ Partial Public Class Fm_data
         Dim sBenOld As String    '上期的
         Dim wdt(12) As DataGridViewTextBoxColumn
         Dim sw() As String
-        Dim sort As System.ComponentModel.ListSortDirection
 
         Dgw_v.RowCount = 0
         Dgw_v.ColumnCount = 0
@@ -262,8 +259,7 @@ Partial Public Class Fm_data
             Dgw_v.Columns(i).SortMode = DataGridViewColumnSortMode.NotSortable
         Next
 
-        sort = System.ComponentModel.ListSortDirection.Ascending
-        Dgw_v.Sort(Dgw_v.Columns(0), sort)
+        Dgw_v.Sort(Dgw_v.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
 
         iq = 0
         itjs = 0
@@ -447,7 +443,6 @@ Partial Public Class Fm_data
         Dim sHao As String
         Dim sBen As String
         Dim sBenOld As String
-        Dim sort As System.ComponentModel.ListSortDirection
 
         Dgw_v.RowCount = 0
         Dgw_v.ColumnCount = 0
@@ -576,8 +571,7 @@ Partial Public Class Fm_data
             Dgw_v.Columns(i).SortMode = DataGridViewColumnSortMode.NotSortable
         Next
 
-        sort = System.ComponentModel.ListSortDirection.Ascending
-        Dgw_v.Sort(Dgw_v.Columns(0), sort)
+        Dgw_v.Sort(Dgw_v.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
 
         Dgw_v.Rows.Add("开奖期", "【点击可模拟】")
         Dgw_v.Rows.Add()

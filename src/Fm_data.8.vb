@@ -154,11 +154,9 @@ Partial Public Class Fm_data
             Dgw_v.Columns(m).SortMode = DataGridViewColumnSortMode.NotSortable
             Dgw_v.Columns(m).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         Next
-        Dim ls As System.ComponentModel.ListSortDirection
-        ls = System.ComponentModel.ListSortDirection.Ascending
         ' Sort by issue number before the summary rows are added, so those rows stay at the
         ' bottom.
-        Dgw_v.Sort(Dgw_v.Columns(0), ls)
+        Dgw_v.Sort(Dgw_v.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
         Dgw_v.Rows.Add("开奖期", "【点击可模拟】")
         Dgw_v.Rows.Add("统计期", p)
         Call S_setDgwData(Dgw_v, 3, 0, Color.Gainsboro, Color.Black, Nothing)

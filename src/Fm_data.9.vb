@@ -581,10 +581,8 @@ Partial Public Class Fm_data
             Dgw_v.Columns(i).SortMode = DataGridViewColumnSortMode.NotSortable
             Dgw_v.Columns(i).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         Next
-        Dim listSortDirection1 As ListSortDirection
-        listSortDirection1 = ListSortDirection.Ascending
         ' Sorted before the footer rows are added, so those rows stay at the bottom.
-        Dgw_v.Sort(Dgw_v.Columns(0), listSortDirection1)
+        Dgw_v.Sort(Dgw_v.Columns(0), ListSortDirection.Ascending)
         Dgw_v.Rows.Add("开奖期")
         Dgw_v.Rows.Add()
         For i = 2 To Dgw_v.ColumnCount - 2

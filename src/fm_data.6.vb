@@ -24,7 +24,6 @@ Partial Public Class Fm_data
         Dim verd(), vejd() As Integer
         Dim cod_bse() As Integer
         Dim qh, oldz, kjh1 As String
-        Dim srtd As ListSortDirection
 
         For a = 0 To colume.Length - 1
             colume(a) = New DataGridViewTextBoxColumn
@@ -182,10 +181,9 @@ hhh:
             Dgw_v.Columns(a).SortMode = DataGridViewColumnSortMode.NotSortable
         Next
 
-        srtd = DirectCast(ListSortDirection.Ascending, ListSortDirection)
         ' qh is stored as a String, so the sort is textual. Draw numbers of equal width keep draw
         ' order. Sorting before the summary rows are added keeps those rows last.
-        Dgw_v.Sort(Dgw_v.Columns(0), srtd)
+        Dgw_v.Sort(Dgw_v.Columns(0), ListSortDirection.Ascending)
 
         Dgw_v.Rows.Add("开奖期", "【点击可模拟】")
         ' This blank row receives the value labels 1 to 31.
@@ -238,7 +236,6 @@ hhh:
         Dim verd(), vejd() As Integer
         Dim cod_bse() As Integer
         Dim qh, oldz, kjh1 As String
-        Dim srtd As ListSortDirection
 
         For a = 0 To colume.Length - 1
             colume(a) = New DataGridViewTextBoxColumn
@@ -383,8 +380,7 @@ hhh:
             Dgw_v.Columns(a).SortMode = DataGridViewColumnSortMode.NotSortable
         Next
 
-        srtd = DirectCast(ListSortDirection.Ascending, ListSortDirection)
-        Dgw_v.Sort(Dgw_v.Columns(0), srtd)
+        Dgw_v.Sort(Dgw_v.Columns(0), ListSortDirection.Ascending)
 
         Dgw_v.Rows.Add("开奖期", "【点击可模拟】")
         Dgw_v.Rows.Add()
@@ -426,7 +422,6 @@ hhh:
         Dim verd(), vejd() As Integer
         Dim cod_bse() As Integer
         Dim qh, oldz As String
-        Dim srtd As ListSortDirection
 
         For a = 0 To colume.Length - 1
             colume(a) = New DataGridViewTextBoxColumn
@@ -561,8 +556,7 @@ kkk:
             Dgw_v.Columns(a).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         Next
 
-        srtd = DirectCast(ListSortDirection.Ascending, ListSortDirection)
-        Dgw_v.Sort(Dgw_v.Columns(0), srtd)
+        Dgw_v.Sort(Dgw_v.Columns(0), ListSortDirection.Ascending)
 
         oldz = ""
         For a = 3 To 6
@@ -612,7 +606,6 @@ kkk:
         Dim verd(), vejd() As Integer
         Dim cod_bse() As Integer
         Dim qh, oldz, kjh1 As String
-        Dim srtd As ListSortDirection
 
         For a = 0 To colume.Length - 1
             colume(a) = New DataGridViewTextBoxColumn
@@ -751,8 +744,7 @@ hhh:
             Dgw_v.Columns(a).SortMode = DataGridViewColumnSortMode.NotSortable
         Next
 
-        srtd = DirectCast(ListSortDirection.Ascending, ListSortDirection)
-        Dgw_v.Sort(Dgw_v.Columns(0), srtd)
+        Dgw_v.Sort(Dgw_v.Columns(0), ListSortDirection.Ascending)
 
         Dgw_v.Rows.Add("开奖期", "【点击可模拟】")
         Dgw_v.Rows.Add()
