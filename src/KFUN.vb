@@ -366,7 +366,7 @@ Public Class KFUN
     ''' starting bounds.
     ''' </summary>
     Public Function F_Kuadu(ByVal str As String, ByVal kd As Integer)
-        Dim i As Integer, kjs As Integer = 1, num As Integer = 0, lot As Integer = 1, dat As Integer, dat_b As Integer = -1, dat_s As Integer = 100
+        Dim i As Integer, kjs As Integer = 1, lot As Integer = 1, dat As Integer, dat_b As Integer = -1, dat_s As Integer = 100
         If kd = 1 Then
             kjs = 3 : lot = 2
         ElseIf kd = 2 Then
@@ -377,8 +377,7 @@ Public Class KFUN
             If dat >= dat_b Then dat_b = dat
             If dat <= dat_s Then dat_s = dat
         Next
-        num = dat_b - dat_s
-        Return num
+        Return dat_b - dat_s
     End Function
     ''' <summary>
     ''' AC value: the number of distinct absolute differences between numbers at different
@@ -510,7 +509,7 @@ Public Class KFUN
     ''' defnum per kd is 35, 33, 22, 15, 11, 9, 12.
     ''' </summary>
     Public Function F_bju(ByVal str As String, ByVal kd As Integer)
-        Dim i As Integer, num As Integer, minN As Integer = -100, maxN As Integer = 100, defnum As Integer, n As Integer, sj As Integer = 1, s As Integer = 0, ddat As Integer = 0
+        Dim i As Integer, maxN As Integer = -100, minN As Integer = 100, defnum As Integer, n As Integer, sj As Integer = 1, ddat As Integer = 0
         defnum = 0 : n = 0
         If kd = 1 Then
             defnum = 35 : n = 1 : sj = 3 : ddat = 2
@@ -528,12 +527,10 @@ Public Class KFUN
             defnum = 12 : n = 1 : sj = 3 : ddat = 2
         End If
         For i = 1 To str.Length Step sj
-            ' maxN ends holding the smallest value and minN the largest.
-            If Val(Mid(str, i, ddat)) <= maxN Then maxN = Val(Mid(str, i, ddat))
-            If Val(Mid(str, i, ddat)) >= minN Then minN = Val(Mid(str, i, ddat))
+            If Val(Mid(str, i, ddat)) <= minN Then minN = Val(Mid(str, i, ddat))
+            If Val(Mid(str, i, ddat)) >= maxN Then maxN = Val(Mid(str, i, ddat))
         Next
-        S = maxN - n + (defnum - minN)
-        Return S
+        Return minN - n + (defnum - maxN)
     End Function
     ''' <summary>
     ''' Weighted sum of ones digits. kd 1 starts at character 2 and steps 3, so it reads the second
