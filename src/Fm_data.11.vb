@@ -20,7 +20,7 @@ Partial Public Class Fm_data
         Dgw_v.RowCount = 0
         ' Update repaints the emptied grid before the long loop below starts.
         Dgw_v.ColumnCount = 0 : Me.Update()
-        Dim i As Integer = 0 : Dim LO As Integer = 0 : Dim HININT As Integer
+        Dim i As Integer = 0 : Dim i_z As Integer = 0 : Dim i_bar As Integer
         Dim dgvc(6) As DataGridViewTextBoxColumn
         For i = 0 To dgvc.Length - 1
             dgvc(i) = New DataGridViewTextBoxColumn()
@@ -48,26 +48,26 @@ Partial Public Class Fm_data
         ' loop sets the value to at most 23.
         Bar.Value = 0 : Bar.Visible = True : Bar.Maximum = Int(Dgw_d.RowCount / 100) + 1
         Dim counts(30), lou_num(30), lou_num_max(30), lian_num(30), lian_num_max(30) As Integer
-        ' Both start as a placeholder draw. On the first row re_lowest keeps this value because
+        ' Both start as a placeholder draw. On the first row re_str_prev keeps this value because
         ' there is no previous row.
-        Dim re_highest As String = "01 02 03 04 05"
-        Dim re_lowest As String = "01 02 03 04 05"
+        Dim re_str As String = "01 02 03 04 05"
+        Dim re_str_prev As String = "01 02 03 04 05"
         For i = 0 To Dgw_d.RowCount - 1
-            LO += 1
+            i_z += 1
             If i > 0 Then
-                ' re_lowest is the previous row's draw, so each row's skew is computed against the
+                ' re_str_prev is the previous row's draw, so each row's skew is computed against the
                 ' row before it. A blank previous row leaves the last non-blank draw in place.
-                If Dgw_d.Rows(i - 1).Cells(1).Value.ToString() <> Nothing Then re_lowest = Dgw_d.Rows(i - 1).Cells(1).Value.ToString()
+                If Dgw_d.Rows(i - 1).Cells(1).Value.ToString() <> Nothing Then re_str_prev = Dgw_d.Rows(i - 1).Cells(1).Value.ToString()
             End If
             ' Rows with a blank draw cell are skipped entirely. They neither lengthen absences nor
             ' break streaks, but they still count toward progress.
             If Dgw_d.Rows(i).Cells(1).Value.ToString() <> Nothing Then
-                re_highest = Dgw_d.Rows(i).Cells(1).Value
+                re_str = Dgw_d.Rows(i).Cells(1).Value
                 '----------------------开始具体统计指标-----------------
                 Dim Exist_num(30) As Integer
                 ' CInt rounds a fractional result. A result outside 0 to 30 raises an
                 ' index-out-of-range error on the next lines.
-                Dim slant_int As Integer = CInt(KFun.F_slant(re_highest, re_lowest, 1))
+                Dim slant_int As Integer = CInt(KFun.F_slant(re_str, re_str_prev, 1))
                 Exist_num(slant_int) = 1
                 counts(slant_int) += 1
                 ' For the value that appeared, its absence run ends and its streak grows. For
@@ -87,9 +87,9 @@ Partial Public Class Fm_data
                 Next j
                 '-----------结束具体统计指标----------------------------
             End If
-            ' LO counts every row, blank or not, so a step lands every 100 grid rows.
-            If LO Mod 100 = 0 Then
-                HININT += 1 : Bar.Value = HININT : Bar.PerformStep()
+            ' i_z counts every row, blank or not, so a step lands every 100 grid rows.
+            If i_z Mod 100 = 0 Then
+                i_bar += 1 : Bar.Value = i_bar : Bar.PerformStep()
             End If
         Next
         ' Rows.Add is given six cells, so the seventh column stays empty.
@@ -106,7 +106,7 @@ Partial Public Class Fm_data
         ' listed from 15 to 165.
         Dgw_v.RowCount = 0
         Dgw_v.ColumnCount = 0 : Me.Update()
-        Dim i As Integer = 0 : Dim LO As Integer = 0 : Dim HININT As Integer
+        Dim i As Integer = 0 : Dim i_z As Integer = 0 : Dim i_bar As Integer
         Dim dgvc(6) As DataGridViewTextBoxColumn
         For i = 0 To dgvc.Length - 1
             dgvc(i) = New DataGridViewTextBoxColumn()
@@ -132,19 +132,19 @@ Partial Public Class Fm_data
         ' Indices 0 to 14 are never shown. A sum above 165 raises an index-out-of-range error.
         Dim counts(165), lou_num(165), lou_num_max(165), lian_num(165), lian_num_max(165) As Integer
         For i = 0 To Dgw_d.RowCount - 1
-            LO += 1
+            i_z += 1
             If Dgw_d.Rows(i).Cells(1).Value.ToString() <> Nothing Then
-                Dim re_highest As String = Dgw_d.Rows(i).Cells(1).Value
-                Dim re_highest_int As Integer = 0
+                Dim re_str As String = Dgw_d.Rows(i).Cells(1).Value
+                Dim re_sum As Integer = 0
                 ' Expects two-digit numbers separated by one space, starting at characters 1, 4,
                 ' 7, 10 and 13. For example, "03 11 19 27 35" sums to 95.
-                For j As Integer = 1 To re_highest.Length Step 3
-                    Dim F_temp As Integer = Val(Mid(re_highest, j, 2))
-                    re_highest_int += F_temp
+                For j As Integer = 1 To re_str.Length Step 3
+                    Dim F_temp As Integer = Val(Mid(re_str, j, 2))
+                    re_sum += F_temp
                 Next
                 Dim Exist_num(165) As Integer
-                counts(re_highest_int) += 1
-                Exist_num(re_highest_int) = 1
+                counts(re_sum) += 1
+                Exist_num(re_sum) = 1
 
                 ' Starts at 15, the sum of 01 to 05. Indices below 15 are not updated here, so a
                 ' smaller sum would be counted but get no absence or streak figures.
@@ -160,8 +160,8 @@ Partial Public Class Fm_data
                     End If
                 Next j
             End If
-            If LO Mod 100 = 0 Then
-                HININT += 1 : Bar.Value = HININT : Bar.PerformStep()
+            If i_z Mod 100 = 0 Then
+                i_bar += 1 : Bar.Value = i_bar : Bar.PerformStep()
             End If
         Next
         For i = 15 To 165
@@ -176,7 +176,7 @@ Partial Public Class Fm_data
         ' fifth.
         Dgw_v.RowCount = 0
         Dgw_v.ColumnCount = 0 : Me.Update()
-        Dim i As Integer = 0 : Dim LO As Integer = 0 : Dim HININT As Integer
+        Dim i As Integer = 0 : Dim i_z As Integer = 0 : Dim i_bar As Integer
         Dim dgvc(6) As DataGridViewTextBoxColumn
         For i = 0 To dgvc.Length - 1
             dgvc(i) = New DataGridViewTextBoxColumn()
@@ -201,18 +201,18 @@ Partial Public Class Fm_data
         Bar.Value = 0 : Bar.Visible = True : Bar.Maximum = Int(Dgw_d.RowCount / 100) + 1
         Dim counts(9), lou_num(9), lou_num_max(9), lian_num(9), lian_num_max(9) As Integer
         For i = 0 To Dgw_d.RowCount - 1
-            LO += 1
+            i_z += 1
             If Dgw_d.Rows(i).Cells(1).Value.ToString() <> Nothing Then
                 Dim re_str As String = Dgw_d.Rows(i).Cells(1).Value
                 ' Characters 1 and 13 hold the first and fifth numbers of the space-separated
                 ' draw.
-                Dim re_highest As Integer = Val(Mid(re_str, 1, 2)) + Val(Mid(re_str, 13, 2))
+                Dim re_hew As Integer = Val(Mid(re_str, 1, 2)) + Val(Mid(re_str, 13, 2))
                 ' Keeps only the units digit. For example, 07 + 28 = 35 gives 5, and 03 + 27 = 30
                 ' gives 0.
-                re_highest = re_highest - Int(re_highest / 10) * 10
+                re_hew = re_hew - Int(re_hew / 10) * 10
                 Dim Exist_num(9) As Integer
-                counts(re_highest) += 1
-                Exist_num(re_highest) = 1
+                counts(re_hew) += 1
+                Exist_num(re_hew) = 1
 
                 For j As Integer = 0 To 9
                     If Exist_num(j) = 1 Then
@@ -226,8 +226,8 @@ Partial Public Class Fm_data
                     End If
                 Next j
             End If
-            If LO Mod 100 = 0 Then
-                HININT += 1 : Bar.Value = HININT : Bar.PerformStep()
+            If i_z Mod 100 = 0 Then
+                i_bar += 1 : Bar.Value = i_bar : Bar.PerformStep()
             End If
         Next
         For i = 0 To 9
@@ -243,7 +243,7 @@ Partial Public Class Fm_data
         ' Same layout and tallying, keyed by the last digit of the sum of the first three numbers.
         Dgw_v.RowCount = 0
         Dgw_v.ColumnCount = 0 : Me.Update()
-        Dim i As Integer = 0 : Dim LO As Integer = 0 : Dim HININT As Integer
+        Dim i As Integer = 0 : Dim i_z As Integer = 0 : Dim i_bar As Integer
         Dim dgvc(6) As DataGridViewTextBoxColumn
         For i = 0 To dgvc.Length - 1
             dgvc(i) = New DataGridViewTextBoxColumn()
@@ -268,16 +268,16 @@ Partial Public Class Fm_data
         Bar.Value = 0 : Bar.Visible = True : Bar.Maximum = Int(Dgw_d.RowCount / 100) + 1
         Dim counts(9), lou_num(9), lou_num_max(9), lian_num(9), lian_num_max(9) As Integer
         For i = 0 To Dgw_d.RowCount - 1
-            LO += 1
+            i_z += 1
             If Dgw_d.Rows(i).Cells(1).Value.ToString() <> Nothing Then
                 Dim re_str As String = Dgw_d.Rows(i).Cells(1).Value
                 ' Characters 1, 4 and 7 hold the first three numbers. For example, "02 09 14 ..."
                 ' sums to 25, and the next line reduces it to 5.
-                Dim re_highest As Integer = Val(Mid(re_str, 1, 2)) + Val(Mid(re_str, 4, 2)) + Val(Mid(re_str, 7, 2))
-                re_highest = re_highest - Int(re_highest / 10) * 10
+                Dim re_hew As Integer = Val(Mid(re_str, 1, 2)) + Val(Mid(re_str, 4, 2)) + Val(Mid(re_str, 7, 2))
+                re_hew = re_hew - Int(re_hew / 10) * 10
                 Dim Exist_num(9) As Integer
-                counts(re_highest) += 1
-                Exist_num(re_highest) = 1
+                counts(re_hew) += 1
+                Exist_num(re_hew) = 1
 
                 For j As Integer = 0 To 9
                     If Exist_num(j) = 1 Then
@@ -291,8 +291,8 @@ Partial Public Class Fm_data
                     End If
                 Next j
             End If
-            If LO Mod 100 = 0 Then
-                HININT += 1 : Bar.Value = HININT : Bar.PerformStep()
+            If i_z Mod 100 = 0 Then
+                i_bar += 1 : Bar.Value = i_bar : Bar.PerformStep()
             End If
         Next
         For i = 0 To 9
@@ -307,7 +307,7 @@ Partial Public Class Fm_data
         ' fourth numbers.
         Dgw_v.RowCount = 0
         Dgw_v.ColumnCount = 0 : Me.Update()
-        Dim i As Integer = 0 : Dim LO As Integer = 0 : Dim HININT As Integer
+        Dim i As Integer = 0 : Dim i_z As Integer = 0 : Dim i_bar As Integer
         Dim dgvc(6) As DataGridViewTextBoxColumn
         For i = 0 To dgvc.Length - 1
             dgvc(i) = New DataGridViewTextBoxColumn()
@@ -332,16 +332,16 @@ Partial Public Class Fm_data
         Bar.Value = 0 : Bar.Visible = True : Bar.Maximum = Int(Dgw_d.RowCount / 100) + 1
         Dim counts(9), lou_num(9), lou_num_max(9), lian_num(9), lian_num_max(9) As Integer
         For i = 0 To Dgw_d.RowCount - 1
-            LO += 1
+            i_z += 1
             If Dgw_d.Rows(i).Cells(1).Value.ToString() <> Nothing Then
                 Dim re_str As String = Dgw_d.Rows(i).Cells(1).Value
                 ' Characters 4, 7 and 10 hold the second to fourth numbers. For example, "01 05 12
                 ' 20 33" sums to 37, which becomes 7.
-                Dim re_highest As Integer = Val(Mid(re_str, 4, 2)) + Val(Mid(re_str, 7, 2)) + Val(Mid(re_str, 10, 2))
-                re_highest = re_highest - Int(re_highest / 10) * 10
+                Dim re_hew As Integer = Val(Mid(re_str, 4, 2)) + Val(Mid(re_str, 7, 2)) + Val(Mid(re_str, 10, 2))
+                re_hew = re_hew - Int(re_hew / 10) * 10
                 Dim Exist_num(9) As Integer
-                counts(re_highest) += 1
-                Exist_num(re_highest) = 1
+                counts(re_hew) += 1
+                Exist_num(re_hew) = 1
 
                 For j As Integer = 0 To 9
                     If Exist_num(j) = 1 Then
@@ -355,8 +355,8 @@ Partial Public Class Fm_data
                     End If
                 Next j
             End If
-            If LO Mod 100 = 0 Then
-                HININT += 1 : Bar.Value = HININT : Bar.PerformStep()
+            If i_z Mod 100 = 0 Then
+                i_bar += 1 : Bar.Value = i_bar : Bar.PerformStep()
             End If
         Next
         For i = 0 To 9
@@ -372,7 +372,7 @@ Partial Public Class Fm_data
         ' Same layout and tallying, keyed by the last digit of the sum of the last three numbers.
         Dgw_v.RowCount = 0
         Dgw_v.ColumnCount = 0 : Me.Update()
-        Dim i As Integer = 0 : Dim LO As Integer = 0 : Dim HININT As Integer
+        Dim i As Integer = 0 : Dim i_z As Integer = 0 : Dim i_bar As Integer
         Dim dgvc(6) As DataGridViewTextBoxColumn
         For i = 0 To dgvc.Length - 1
             dgvc(i) = New DataGridViewTextBoxColumn()
@@ -397,16 +397,16 @@ Partial Public Class Fm_data
         Bar.Value = 0 : Bar.Visible = True : Bar.Maximum = Int(Dgw_d.RowCount / 100) + 1
         Dim counts(9), lou_num(9), lou_num_max(9), lian_num(9), lian_num_max(9) As Integer
         For i = 0 To Dgw_d.RowCount - 1
-            LO += 1
+            i_z += 1
             If Dgw_d.Rows(i).Cells(1).Value.ToString() <> Nothing Then
                 Dim re_str As String = Dgw_d.Rows(i).Cells(1).Value
                 ' Characters 7, 10 and 13 hold the third to fifth numbers. For example, 18 + 26 +
                 ' 33 = 77 gives 7 after the next line.
-                Dim re_highest As Integer = Val(Mid(re_str, 7, 2)) + Val(Mid(re_str, 10, 2)) + Val(Mid(re_str, 13, 2))
-                re_highest = re_highest - Int(re_highest / 10) * 10
+                Dim re_hew As Integer = Val(Mid(re_str, 7, 2)) + Val(Mid(re_str, 10, 2)) + Val(Mid(re_str, 13, 2))
+                re_hew = re_hew - Int(re_hew / 10) * 10
                 Dim Exist_num(9) As Integer
-                counts(re_highest) += 1
-                Exist_num(re_highest) = 1
+                counts(re_hew) += 1
+                Exist_num(re_hew) = 1
 
                 For j As Integer = 0 To 9
                     If Exist_num(j) = 1 Then
@@ -420,8 +420,8 @@ Partial Public Class Fm_data
                     End If
                 Next j
             End If
-            If LO Mod 100 = 0 Then
-                HININT += 1 : Bar.Value = HININT : Bar.PerformStep()
+            If i_z Mod 100 = 0 Then
+                i_bar += 1 : Bar.Value = i_bar : Bar.PerformStep()
             End If
         Next
         For i = 0 To 9

@@ -46,7 +46,7 @@ Partial Public Class Fm_data
         Dim Shu As Integer = 0
         Dim Qs As Integer = 0
         Dim ZS As Integer = 0
-        Dim Bar_Value As Integer = 0
+        Dim Row_n As Integer = 0
         Dim Bar_n As Integer = 0
         Dim Ls As Integer = 0
 
@@ -120,21 +120,21 @@ Partial Public Class Fm_data
                 ' draws 151 to 200, while miss counts and longest gaps still build up from the
                 ' first row.
                 If ZS > Shu - Qs Then
-                    Bar_Value += 1
-                    ' Rows are appended in draw order and sorted only later, so Bar_Value - 1 is
+                    Row_n += 1
+                    ' Rows are appended in draw order and sorted only later, so Row_n - 1 is
                     ' the index of the row just added.
                     Dgw_v.Rows.Add(H_Qh, H_Qq, H_Hq, Qh_wc)
 
                     For J = 0 To q_wc.Length - 1
                         If q_wc(J) = 0 Then
                             zd_wc(J) += 1
-                            Dgw_v.Rows(Bar_Value - 1).Cells((J + 4)).Value = "●"
+                            Dgw_v.Rows(Row_n - 1).Cells((J + 4)).Value = "●"
                         Else
                             ' Counts above 99 show as ○ instead of the number.
                             If q_wc(J) > 99 Then
-                                Dgw_v.Rows(Bar_Value - 1).Cells((J + 4)).Value = "○"
+                                Dgw_v.Rows(Row_n - 1).Cells((J + 4)).Value = "○"
                             Else
-                                Dgw_v.Rows(Bar_Value - 1).Cells((J + 4)).Value = q_wc(J)
+                                Dgw_v.Rows(Row_n - 1).Cells((J + 4)).Value = q_wc(J)
                             End If
                         End If
                     Next
@@ -177,7 +177,7 @@ Partial Public Class Fm_data
 
         ' zd_wc counts hits only inside the shown window, while the longest-gap row below covers
         ' every draw read.
-        Dgw_v.Rows.Add("统计期", Bar_Value, "次数→")
+        Dgw_v.Rows.Add("统计期", Row_n, "次数→")
         For I = 4 To Dgw_v.ColumnCount - 1
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(I).Value = zd_wc(I - 4)
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(I).Style.BackColor = Color.PaleGreen
@@ -241,7 +241,7 @@ Partial Public Class Fm_data
         Dim Shu As Integer = 0
         Dim Qs As Integer = 0
         Dim ZS As Integer = 0
-        Dim Bar_Value As Integer = 0
+        Dim Row_n As Integer = 0
         Dim Bar_n As Integer = 0
         Dim Ls As Integer = 0
 
@@ -304,19 +304,19 @@ Partial Public Class Fm_data
 
                 ' Same window rule: only the last Qs back-zone draws are listed.
                 If ZS > Shu - Qs Then
-                    Bar_Value += 1
+                    Row_n += 1
                     Dgw_v.Rows.Add(H_Qh, H_Qq, H_Hq, Qh_wc)
                     ' Starts at 1 because slot J maps to column J + 3, so slot 0 is counted but
                     ' has no column.
                     For J = 1 To q_wc.Length - 1
                         If q_wc(J) = 0 Then
                             zd_wc(J) += 1
-                            Dgw_v.Rows(Bar_Value - 1).Cells((J + 3)).Value = "●"
+                            Dgw_v.Rows(Row_n - 1).Cells((J + 3)).Value = "●"
                         Else
                             If q_wc(J) > 99 Then
-                                Dgw_v.Rows(Bar_Value - 1).Cells((J + 3)).Value = "○"
+                                Dgw_v.Rows(Row_n - 1).Cells((J + 3)).Value = "○"
                             Else
-                                Dgw_v.Rows(Bar_Value - 1).Cells((J + 3)).Value = q_wc(J)
+                                Dgw_v.Rows(Row_n - 1).Cells((J + 3)).Value = q_wc(J)
                             End If
                         End If
                     Next
@@ -352,7 +352,7 @@ Partial Public Class Fm_data
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(I).Style.ForeColor = Color.Black
         Next
 
-        Dgw_v.Rows.Add("统计期", Bar_Value, "次数→")
+        Dgw_v.Rows.Add("统计期", Row_n, "次数→")
         For I = 4 To Dgw_v.ColumnCount - 1
             ' Offset 3 matches the J + 3 mapping above, so column 4 shows slot 1.
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(I).Value = zd_wc(I - 3)
@@ -416,7 +416,7 @@ Partial Public Class Fm_data
         Dim Shu As Integer = 0
         Dim Qs As Integer = 0
         Dim ZS As Integer = 0
-        Dim Bar_Value As Integer = 0
+        Dim Row_n As Integer = 0
         Dim Bar_n As Integer = 0
         Dim Ls As Integer = 0
 
@@ -479,17 +479,17 @@ Partial Public Class Fm_data
 
                 ' Same window rule: only the last Qs back-zone draws are listed.
                 If ZS > Shu - Qs Then
-                    Bar_Value += 1
+                    Row_n += 1
                     Dgw_v.Rows.Add(H_Qh, H_Qq, H_Hq, Qh_wc)
                     For J = 0 To q_wc.Length - 1
                         If q_wc(J) = 0 Then
                             zd_wc(J) += 1
-                            Dgw_v.Rows(Bar_Value - 1).Cells((J + 4)).Value = "●"
+                            Dgw_v.Rows(Row_n - 1).Cells((J + 4)).Value = "●"
                         Else
                             If q_wc(J) > 99 Then
-                                Dgw_v.Rows(Bar_Value - 1).Cells((J + 4)).Value = "○"
+                                Dgw_v.Rows(Row_n - 1).Cells((J + 4)).Value = "○"
                             Else
-                                Dgw_v.Rows(Bar_Value - 1).Cells((J + 4)).Value = q_wc(J)
+                                Dgw_v.Rows(Row_n - 1).Cells((J + 4)).Value = q_wc(J)
                             End If
                         End If
                     Next
@@ -525,7 +525,7 @@ Partial Public Class Fm_data
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(I).Style.ForeColor = Color.Black
         Next
 
-        Dgw_v.Rows.Add("统计期", Bar_Value, "次数→")
+        Dgw_v.Rows.Add("统计期", Row_n, "次数→")
         For I = 4 To Dgw_v.ColumnCount - 1
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(I).Value = zd_wc(I - 4)
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(I).Style.BackColor = Color.PaleGreen

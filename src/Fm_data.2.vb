@@ -8,25 +8,25 @@ Partial Public Class Fm_data
     ''' </summary>
     Private Sub TVW_AfterSelect(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TVW.AfterSelect
 
-        ' These are category and separator nodes with no view of their own. fklipp(9) declares ten
+        ' These are category and separator nodes with no view of their own. tvwSkip(9) declares ten
         ' elements, indexes 0 to 9.
-        Dim fklipp(9) As String
-        fklipp(0) = "走势"
-        fklipp(1) = "统计"
-        fklipp(2) = "预测"
-        fklipp(3) = "前区走势图"
-        fklipp(4) = "前区统计表"
-        fklipp(5) = "后区走势图"
-        fklipp(6) = "后区统计表"
-        fklipp(7) = "前区预测"
-        fklipp(8) = "后区预测"
-        fklipp(9) = "----------"
+        Dim tvwSkip(9) As String
+        tvwSkip(0) = "走势"
+        tvwSkip(1) = "统计"
+        tvwSkip(2) = "预测"
+        tvwSkip(3) = "前区走势图"
+        tvwSkip(4) = "前区统计表"
+        tvwSkip(5) = "后区走势图"
+        tvwSkip(6) = "后区统计表"
+        tvwSkip(7) = "前区预测"
+        tvwSkip(8) = "后区预测"
+        tvwSkip(9) = "----------"
 
         Dim ina As Integer
-        For ina = 0 To fklipp.Length - 1
+        For ina = 0 To tvwSkip.Length - 1
             ' Leaving here also skips the status label update, so the label keeps naming the last
             ' real view, which the period selector relies on.
-            If e.Node.Text = fklipp(ina) Then Exit Sub
+            If e.Node.Text = tvwSkip(ina) Then Exit Sub
         Next
 
         If e.Node.Text = "前区开奖" Then S_zs_jb()

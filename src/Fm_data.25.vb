@@ -7,12 +7,12 @@ Partial Public Class Fm_data
 
     Private Sub S_HQ_Onekey()
         Dim i, j, k, n, erow, bcnt As Integer
-        Dim okcnt, fred, nowfred, mfred As Integer	'总记录数，当前连错，最大连对，最大连错
+        Dim okcnt, fred, mofc, mfred As Integer	'总记录数，当前连错，最大连对，最大连错
         Dim lfs, ofs, lfc, ofc, vlfc As Integer '总期数，统计期数，已统计期数，当前连对，错误期数
         Dim ncmp, nvmp, tmcnt As Integer '杀码符合，热码符合，注数合计
         Dim maxcnt, mincnt As Integer '最多注，最少注
         Dim ArM() As Integer	'统计不符合的个数
-        Dim Wc1, Rdszlh, Wc3, Wc4, Wc5, Wc6, Wc7, Wc8, vok_s As String
+        Dim Wc1, Wc2, Wc3, Wc4, Wc5, Wc6, Wc7, Wc8, vok_s As String
         Dim Dd_v As DataGridViewTextBoxColumn()
 
         Dgw_v.RowCount = 0
@@ -63,7 +63,7 @@ Partial Public Class Fm_data
             ofs = Val(Cmb_d_q.Text)
         End If
 
-        Wc1 = "" : Wc3 = "" : Wc4 = "" : Rdszlh = "" : Wc5 = "" : Wc6 = "" : Wc7 = "" : Wc8 = ""
+        Wc1 = "" : Wc3 = "" : Wc4 = "" : Wc2 = "" : Wc5 = "" : Wc6 = "" : Wc7 = "" : Wc8 = ""
         vok_s = "678842346784297865128912451587589726749589785259716597163224568975256781594576823634275682467865377572737399"
         '历史 胆杀 杀 B   尾差     和   上 A
         Bar.Value = 0 : Bar.Visible = True
@@ -84,7 +84,7 @@ Partial Public Class Fm_data
                 If lfs > okcnt - ofs Then
                     lfc = lfc + 1
                     '初始变量:历史5,胆1,杀14
-                    If i > 0 Then Rdszlh = Dgw_d.Rows(i - 1).Cells(2).Value.ToString		'生成上期后区
+                    If i > 0 Then Wc2 = Dgw_d.Rows(i - 1).Cells(2).Value.ToString		'生成上期后区
                     ' Rows 0 to 2 have fewer than three earlier draws, so they keep the previous
                     ' value of vok_s.
                     If i > 2 Then vok_s = Dgw_d.Rows(i - 1).Cells(1).Value.ToString & Dgw_d.Rows(i - 1).Cells(2).Value.ToString _
@@ -98,7 +98,7 @@ Partial Public Class Fm_data
                     '比对数字
                     ncmp = 0 : n = 0
                     Wc5 = CStr(F_HQ_Kills(vok_s))		'生成杀码
-                    Wc6 = (Val(Mid(Rdszlh, 1, 2)) + Val(Mid(Rdszlh, 4, 2))).ToString	'生前B
+                    Wc6 = (Val(Mid(Wc2, 1, 2)) + Val(Mid(Wc2, 4, 2))).ToString	'生前B
                     Wc7 = (Val(Mid(Wc4, 1, 2)) + Val(Mid(Wc4, 4, 2))).ToString	'生后A
                     Wc8 = Math.Abs(Val(Mid(Wc4, 2, 1)) - Val(Mid(Wc4, 5, 1))).ToString	'生后尾差
                     Dim col As New Collection '历史5个
@@ -152,7 +152,7 @@ Partial Public Class Fm_data
                         If n > 0 Then GoTo L1
                         n = 0 : If mh = Wc6 Then n = 1  '统计杀 B
                         If n > 0 Then GoTo L1
-                        n = 0 : If Mid(mn, 1, 2) = Mid(Rdszlh, 1, 2) Then n = 1  '统计公式
+                        n = 0 : If Mid(mn, 1, 2) = Mid(Wc2, 1, 2) Then n = 1  '统计公式
                         If n > 0 Then GoTo L1
 
 L1:                     If n > 0 Then HTB.Rows.Remove(HTB.Rows(m))
@@ -201,13 +201,13 @@ L1:                     If n > 0 Then HTB.Rows.Remove(HTB.Rows(m))
                     '------------------------------------------------------------------------------------
                     n = 0
                     '统计公式
-                    If Mid(Rdszlh, 1, 2) = Mid(Wc4, 1, 2) Then n = 1
+                    If Mid(Wc2, 1, 2) = Mid(Wc4, 1, 2) Then n = 1
                     If n > 0 Then ArM(5) = ArM(5) + 1 : GoTo L2	'+1
                     '----------------------------------------------------------------------------------------
 L2:                 If n > 0 Then
                         vlfc = vlfc + 1
                         Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(4).Value = "×"
-                        If ofc >= nowfred Then nowfred = ofc  '求最大对数
+                        If ofc >= mofc Then mofc = ofc  '求最大对数
                         ofc = 0 : fred = fred + 1
                     Else
                         If fred >= mfred Then mfred = fred '求最大错数
@@ -224,7 +224,7 @@ L2:                 If n > 0 Then
         Next 'i次
         ' A streak still running after the last draw is never closed inside the loop, so it is
         ' compared here.
-        If ofc >= nowfred Then nowfred = ofc
+        If ofc >= mofc Then mofc = ofc
         If fred >= mfred Then mfred = fred
         For i = 0 To Dgw_v.RowCount - 1
             If Dgw_v.Rows(i).Cells(4).Value = "×" Then
@@ -251,7 +251,7 @@ L2:                 If n > 0 Then
         Dgw_v.Rows.Add("", "当前胜率:", "", "", Format((lfc - vlfc) / Math.Max(lfc, 1) * 100, "0").PadLeft(2) & "%")
         Dgw_v.Rows.Add()
         Dgw_v.Rows.Add("", "最大连错:", "", "", mfred.ToString.PadLeft(3))
-        Dgw_v.Rows.Add("", "最大连对:", "", "", nowfred.ToString.PadLeft(3))
+        Dgw_v.Rows.Add("", "最大连对:", "", "", mofc.ToString.PadLeft(3))
 
         ' Colors only the six summary rows added above, so the prediction row keeps its PaleGreen.
         For m = Dgw_v.RowCount - 1 To Dgw_v.RowCount - 6 Step -1

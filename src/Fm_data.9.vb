@@ -36,16 +36,16 @@ Partial Public Class Fm_data
         k_tj_dc = 0
         ' The bar advances one step per 100 rows, so 250 rows give a maximum of 3.
         Bar.Value = 0 : Bar.Visible = True : Bar.Maximum = Int(Dgw_v.RowCount / 100) + 1
-        Dim s_hm, s_iDate, ss As String
-        s_hm = "" : s_iDate = "" : ss = ""
+        Dim s_hm, s_hm_prev, ss As String
+        s_hm = "" : s_hm_prev = "" : ss = ""
         For i = 0 To Dgw_v.RowCount - 1
             k_tj_jjc = k_tj_jjc + 1
             s_hm = Dgw_v.Rows(i).Cells(1).Value
-            s_iDate = "" : ss = ""
+            s_hm_prev = "" : ss = ""
             If i > 0 Then
                 ' The previous row's numbers feed the slant statistic. The first row has no
                 ' previous row and passes an empty string.
-                If Dgw_v.Rows(i - 1).Cells(1).Value.ToString <> Nothing Then s_iDate = Dgw_v.Rows(i - 1).Cells(1).Value
+                If Dgw_v.Rows(i - 1).Cells(1).Value.ToString <> Nothing Then s_hm_prev = Dgw_v.Rows(i - 1).Cells(1).Value
             End If
             Dim int_hm(4) As Integer
             Dim x_num As Integer
@@ -62,8 +62,8 @@ Partial Public Class Fm_data
                 int_hm(y_num - 1) = x_num
             Next k
             y_num = 0
-            For k = 1 To s_iDate.Length Step 3
-                x_num = Val(Mid(s_iDate, k, 2))
+            For k = 1 To s_hm_prev.Length Step 3
+                x_num = Val(Mid(s_hm_prev, k, 2))
                 y_num = y_num + 1
                 int_wh(y_num - 1) = x_num
             Next k
@@ -93,7 +93,7 @@ Partial Public Class Fm_data
             '散度
             int_tj(2) = KFun.F_scatter(s_hm, 1)
             '偏度
-            int_tj(3) = KFun.F_slant(s_hm, s_iDate, 1)
+            int_tj(3) = KFun.F_slant(s_hm, s_hm_prev, 1)
             '和值
             For k = 0 To int_hm.Length - 1
                 int_tj(4) = int_tj(4) + int_hm(k)
