@@ -128,13 +128,13 @@ Partial Public Class Fm_data
                     For J = 0 To q_wc.Length - 1
                         If q_wc(J) = 0 Then
                             zd_wc(J) += 1
-                            Dgw_v.Rows(Row_n - 1).Cells((J + 4)).Value = "●"
+                            Dgw_v.Rows(Row_n - 1).Cells(J + 4).Value = "●"
                         Else
                             ' Counts above 99 show as ○ instead of the number.
                             If q_wc(J) > 99 Then
-                                Dgw_v.Rows(Row_n - 1).Cells((J + 4)).Value = "○"
+                                Dgw_v.Rows(Row_n - 1).Cells(J + 4).Value = "○"
                             Else
-                                Dgw_v.Rows(Row_n - 1).Cells((J + 4)).Value = q_wc(J)
+                                Dgw_v.Rows(Row_n - 1).Cells(J + 4).Value = q_wc(J)
                             End If
                         End If
                     Next
@@ -311,12 +311,12 @@ Partial Public Class Fm_data
                     For J = 1 To q_wc.Length - 1
                         If q_wc(J) = 0 Then
                             zd_wc(J) += 1
-                            Dgw_v.Rows(Row_n - 1).Cells((J + 3)).Value = "●"
+                            Dgw_v.Rows(Row_n - 1).Cells(J + 3).Value = "●"
                         Else
                             If q_wc(J) > 99 Then
-                                Dgw_v.Rows(Row_n - 1).Cells((J + 3)).Value = "○"
+                                Dgw_v.Rows(Row_n - 1).Cells(J + 3).Value = "○"
                             Else
-                                Dgw_v.Rows(Row_n - 1).Cells((J + 3)).Value = q_wc(J)
+                                Dgw_v.Rows(Row_n - 1).Cells(J + 3).Value = q_wc(J)
                             End If
                         End If
                     Next
@@ -484,12 +484,12 @@ Partial Public Class Fm_data
                     For J = 0 To q_wc.Length - 1
                         If q_wc(J) = 0 Then
                             zd_wc(J) += 1
-                            Dgw_v.Rows(Row_n - 1).Cells((J + 4)).Value = "●"
+                            Dgw_v.Rows(Row_n - 1).Cells(J + 4).Value = "●"
                         Else
                             If q_wc(J) > 99 Then
-                                Dgw_v.Rows(Row_n - 1).Cells((J + 4)).Value = "○"
+                                Dgw_v.Rows(Row_n - 1).Cells(J + 4).Value = "○"
                             Else
-                                Dgw_v.Rows(Row_n - 1).Cells((J + 4)).Value = q_wc(J)
+                                Dgw_v.Rows(Row_n - 1).Cells(J + 4).Value = q_wc(J)
                             End If
                         End If
                     Next

@@ -118,7 +118,7 @@ Partial Public Class Fm_data
         Dgw_v.Rows.Add("开奖期", "[点击模拟]")
         Dgw_v.Rows.Add()
         For i = 3 To Dgw_v.ColumnCount - 1
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Value = sT(i - 3).ToString
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Value = sT(i - 3)
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Style.BackColor = Color.Gainsboro
         Next i
         If Dgw_v.RowCount > 0 Then Dgw_v.CurrentCell = Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(0)

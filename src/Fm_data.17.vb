@@ -240,9 +240,8 @@ Partial Public Class Fm_data
         Dim b As Integer = 0
         Dim num(12) As Integer
         For a = 0 To num.Length - 1
-            ' The string is converted back to Integer on assignment. Indices 0 to 12 hold 2 to 14,
-            ' matching Mod 13 below.
-            num(a) = (a + 2).ToString
+            ' Indices 0 to 12 hold 2 to 14, matching Mod 13 below.
+            num(a) = a + 2
         Next
         Dim chang As String = "463456977852245567879933568974555944568965656989733154689742456745568541356798974832457254154877656025487645765868545893442157968375"
         Dim temp As String = ""
@@ -332,7 +331,7 @@ Partial Public Class Fm_data
         Dim num(22) As Integer
         For a = 0 To num.Length - 1
             ' Indices 0 to 22 hold 3 to 25, matching Mod 23 below.
-            num(a) = (a + 3).ToString
+            num(a) = a + 3
         Next
         Dim chang As String = "69778522455678799335689745559445689656562454698973346897884697826569978522124856797423897524944542547"
         Dim temp As String = ""

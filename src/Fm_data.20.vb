@@ -117,7 +117,7 @@ Partial Public Class Fm_data
         Bar.Maximum = Int(Dgw_d.RowCount / 100) + 1
 
 
-        Dim B((4 - 1)), B1((4 - 1)), Z(4 - 1), S(4 - 1), S1(4 - 1) As Integer ' 当前许中连对 连错 
+        Dim B(4 - 1), B1(4 - 1), Z(4 - 1), S(4 - 1), S1(4 - 1) As Integer ' 当前许中连对 连错 
         Dim W(6 - 1), W1(3 - 1) As Integer
         '开始 
         k1 = 0

@@ -115,7 +115,7 @@ Partial Public Class Fm_data
                 ji = Dgw_d.Rows(i).Cells(0).Value.ToString
                 sh = Dgw_d.Rows(i).Cells(1).Value.ToString
                 hj = Dgw_d.Rows(i).Cells(2).Value.ToString
-                hz = CStr(KFun.F_StrN(hz))
+                hz = KFun.F_StrN(hz)
                 ' hj is read as two two-digit numbers at positions 1 and 4, e.g. "03 08".
                 Dim k_h = Mid(hj, 1, 2) & " " & Mid(hj, 4, 2)
                 Dim k_j, k_b, k_s As String
@@ -268,7 +268,7 @@ Partial Public Class Fm_data
         Dgw_v.Rows.Add("", "当前胜率")
         For kk = 3 To Dgw_v.ColumnCount - 2
             ' Hits over tested draws, e.g. 38 of 50 shows "76%".
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(kk).Value = Format(CDbl(sc(kk - 3) / q_t * 100), "0").PadLeft(2) & "%"
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(kk).Value = Format(sc(kk - 3) / q_t * 100, "0").PadLeft(2) & "%"
         Next
 
         Dgw_v.Rows.Add()
@@ -287,7 +287,7 @@ Partial Public Class Fm_data
         For i = Dgw_v.RowCount - 5 To Dgw_v.RowCount - 1
             tm += 1
             Dgw_v.Rows(i).Cells(Dgw_v.ColumnCount - 1).Value = tm - 1 & "】" & sa(tm - 1).ToString.PadLeft(3) & Space(2) & _
-            Format(CDbl(sa(tm - 1) / q_t * 100), "0").PadLeft(2) & "%"
+            Format(sa(tm - 1) / q_t * 100, "0").PadLeft(2) & "%"
         Next
 
         For i = Dgw_v.RowCount - 1 To Dgw_v.RowCount - 5 Step -1
