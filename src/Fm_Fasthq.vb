@@ -3,7 +3,7 @@ Public Class Fm_fasthq
 
     Private Sub Fm_fasthq_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Every ball starts unselected when the form loads.
-        For i = 0 To 11
+        For i = 0 To F_tzbtn.length - 1
             F_tzbtn()(i).BackColor = Color.WhiteSmoke
         Next
     End Sub

@@ -370,7 +370,7 @@ Partial Public Class Fm_data
                 If ibs > (iq - itjs) Then
                     iqs += 1
                     Dgw_v.Rows.Add(sHao, sBen, ibh)
-                    For j = 0 To 9
+                    For j = 0 To iy.Length - 1
                         If iy(j) = 0 Then
                             iw(j) += 1
                             Dgw_v.Rows(iqs - 1).Cells(j + 3).Value = "●"
@@ -541,7 +541,7 @@ Partial Public Class Fm_data
                     iqs += 1
                     Dgw_v.Rows.Add(sHao, sBen, idw)
                     ' Values 0 and 1 still count misses and maxima but get no column.
-                    For k As Integer = 2 To 32
+                    For k As Integer = 2 To ihao.Length - 1
                         If ihao(k) = 0 Then
                             ihao1(k) += 1
                             Dgw_v.Rows(iqs - 1).Cells(k + 1).Value = "●"

@@ -12,7 +12,7 @@ Public Class Fm_main
             t.Columns.Add("tzhm", GetType(String))
             t.Columns.Add("n", GetType(Integer))
         Next
-        For i = 0 To 34
+        For i = 0 To Qbtn.Length - 1
             Qbtn(i) = New Button With {.Text = (i + 1).ToString("00"), .BackColor = Color.WhiteSmoke, .FlatStyle = FlatStyle.Popup, _
                 .Size = New Size(28, 24), .Location = New Point(4 + (i Mod 7) * 30, 4 + (i \ 7) * 26)}
             AddHandler Qbtn(i).Click, AddressOf Btn_ball_Click

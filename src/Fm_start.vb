@@ -15,7 +15,7 @@ Public Class Fm_start
 
         If Not My.Computer.FileSystem.FileExists(p2) Then
             TimerA.Stop()
-            MsgBox("程序的相关文件已损坏或不存在!" & vbCrLf & "请重新安装程序后再试,或与作者联系!", 16, "抱歉...") : Application.Exit() : Exit Sub
+            MsgBox("程序的相关文件已损坏或不存在!" & vbCrLf & "请重新安装程序后再试,或与作者联系!", MsgBoxStyle.Critical, "抱歉...") : Application.Exit() : Exit Sub
         End If
 
         TbDltTableAdapter.Fill(TalraniaDataSet.TbDlt)

@@ -150,7 +150,7 @@ Partial Public Class Fm_data
             ' added only after this loop.
             Dgw_v.Rows.Add(qh, oldz, mmt)
 
-            For b = 1 To 31
+            For b = 1 To verd.Length - 1
                 ' vejd counts hits inside the shown window only, while cod_bse covers all draws.
                 If verd(b) = 0 Then
                     vejd(b) = vejd(b) + 1
@@ -348,7 +348,7 @@ hhh:
             jgb = jgb + 1
             Dgw_v.Rows.Add(qh, oldz, mmt)
 
-            For b = 0 To 30
+            For b = 0 To verd.Length - 1
                 If verd(b) = 0 Then
                     vejd(b) = vejd(b) + 1
                     Dgw_v.Rows(jgb - 1).Cells(b + 3).Value = "●"
