@@ -71,8 +71,7 @@ Partial Public Class Fm_data
                 If iii > 0 Then
                     '上一期
                     pp_q = CStr(Dgw_v.Rows(iii - 1).Cells(1).Value)
-                    Dim L_z As Integer = pp_q.Length
-                    For jjj = 1 To L_z Step 3
+                    For jjj = 1 To pp_q.Length Step 3
                         N = N + 1
                         Dim TT As Integer = Int(Mid(pp_q, jjj, 2))
                         NUM_new(0) = NUM_new(0) + TT
@@ -100,12 +99,11 @@ Partial Public Class Fm_data
 
                 N = 0  ' N 为号码所在的位置
 
-                Dim L As Integer = str_q.Length
                 ' Each number is two digits plus one separator, so Mid at 1, 4, 7, ... reads them
                 ' in order and N is the position. Example: "03 12 17 25 33" gives sum 90,
                 ' first+last 36, first three 32, middle three 54 and last three 75, which are kept
                 ' as 0, 6, 2, 4 and 5.
-                For jjj = 1 To L Step 3
+                For jjj = 1 To str_q.Length Step 3
                     N = N + 1
                     Dim TT As Integer = Int(Mid(str_q, jjj, 2))
                     NUM(0) = NUM(0) + TT
@@ -297,11 +295,10 @@ Partial Public Class Fm_data
                 TEXT_q = Dgw_d.Rows(iii).Cells(0).Value
                 TEXT_w = Dgw_d.Rows(iii).Cells(1).Value
                 Dim NUM(9) As Integer
-                Dim L As Integer = TEXT_w.Length
                 ' Starting at 2 with step 3 reads the second digit of each two-digit number.
                 ' Setting NUM(TT) to 1 drops repeats, so "03 12 17 25 33" gives the tail group
                 ' "2357" of length 4.
-                For jjj = 2 To L Step 3
+                For jjj = 2 To TEXT_w.Length Step 3
                     ' 号码的尾数
                     Dim TT As Integer = Val(Mid(TEXT_w, jjj, 1))
                     NUM(TT) = 1

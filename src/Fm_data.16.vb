@@ -448,12 +448,11 @@ Partial Public Class Fm_data
                 ' Dim with bounds creates a new zeroed array on each pass, so flags never carry
                 ' over between draws.
                 Dim old_m(12) As Integer  '用于记录是否有新遗漏
-                Dim a, b As Integer
-                a = sd_hq.Length
+                Dim b As Integer
                 ' Numbers are read every three characters: "03 11" gives 3, then 11. Any value
                 ' above 12 throws, and 0 is counted in cw(0) but never listed. A number repeated
                 ' in one draw adds twice to cw but counts as one hit.
-                For j = 1 To a Step 3
+                For j = 1 To sd_hq.Length Step 3
                     b = Val(Mid(sd_hq, j, 2))
                     cw(b) = cw(b) + 1
                     old_m(b) = 1
@@ -547,10 +546,9 @@ Partial Public Class Fm_data
                 Dim sd_hq As String
                 sd_hq = Dgw_d.Rows(iRow).Cells(2).Value
                 Dim old_m(9) As Integer  '用于记录是否有新遗漏
-                Dim a, b As Integer
-                a = sd_hq.Length
+                Dim b As Integer
                 ' The second character of each number is its last digit: "03 11" gives 3 and 1.
-                For j = 2 To a Step 3
+                For j = 2 To sd_hq.Length Step 3
                     b = Val(Mid(sd_hq, j, 1))
                     old_m(b) = 1
                 Next j

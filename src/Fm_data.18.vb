@@ -316,10 +316,9 @@ Partial Public Class Fm_data
                 Dim yuchuli_shijian1 As Integer = 0
                 Dim yuchuli_shijian2 As Integer = 0
                 Dim yuchuli_shijian3 As Integer = 0
-                Dim lenn As Integer = str_sy.Length
                 ' Draws read as "NN NN NN NN NN", so positions 2, 5, 8... are unit digits. For "03
                 ' 11 17 25 34": 3+1+7+5+4 = 20, tail 0, the same as the sum 90 mod 10.
-                For n = 2 To lenn Step 3
+                For n = 2 To str_sy.Length Step 3
                     yuchuli_shijian1 = yuchuli_shijian1 + Val(Mid(str_sy, n, 1))
                 Next
                 yuchuli_shijian1 = yuchuli_shijian1 Mod 10

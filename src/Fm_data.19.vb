@@ -81,16 +81,15 @@ Partial Public Class Fm_data
                 If Dgw_d.Rows(S_Row).Cells(1).Value.ToString <> Nothing Then S_ok += 1
                 '读取期号前区后区糖
                 S_QH = Dgw_d.Rows(S_Row).Cells(0).Value.ToString : S_qu = Dgw_d.Rows(S_Row).Cells(1).Value.ToString
-                Dim num(9) As Integer : Dim qu_Len As Integer = S_qu.Length
+                Dim num(9) As Integer
                 '开奖号号打包
-                For S_Col = 2 To qu_Len Step 3 : num(Val(Mid(S_qu, S_Col, 1))) = 1 : Next
+                For S_Col = 2 To S_qu.Length Step 3 : num(Val(Mid(S_qu, S_Col, 1))) = 1 : Next
                 ' Takes the first and fifth numbers only. "01 35" gives S_qj "11" and S_qy "12",
                 ' since 35 Mod 3 = 2.
                 QU_K = Mid(S_qu, 1, 2) + " " + Mid(S_qu, 13, 2)
                 Dim S_qj As String = "" : Dim S_qz As String = "" : Dim S_qy As String = ""
-                Dim S_Len As Integer = QU_K.Length
                 '分析奇偶质合，大小，012，走势
-                For S_Col = 1 To S_Len Step 3 : S_qj += (Val(Mid(QU_K, S_Col, 2)) Mod 2).ToString : S_qz += KFun.F_zh_str(Mid(QU_K, S_Col, 2)).ToString : S_qy += (Val(Mid(QU_K, S_Col, 2)) Mod 3).ToString : Next
+                For S_Col = 1 To QU_K.Length Step 3 : S_qj += (Val(Mid(QU_K, S_Col, 2)) Mod 2).ToString : S_qz += KFun.F_zh_str(Mid(QU_K, S_Col, 2)).ToString : S_qy += (Val(Mid(QU_K, S_Col, 2)) Mod 3).ToString : Next
                 ' Rules see only draws before this row: rows S_Row-1, S_Row-3 and S_Row-2, in that
                 ' order. Rows 0 to 2 lack three earlier rows and reuse whatever S_hb_haoma holds
                 ' at that point.

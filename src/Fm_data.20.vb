@@ -181,8 +181,7 @@ Partial Public Class Fm_data
                 ' Counts draw numbers that appear in the kill list. Any hit marks the kill as
                 ' missed.
                 For N = 1 To N12 Step 3
-                    Dim N6 As Integer = z33(2).Length
-                    For N7 = 1 To N6 Step 3
+                    For N7 = 1 To z33(2).Length Step 3
                         If Mid(r, N, 2) = Mid(z33(2), N7, 2) Then K4 = K4 + 1
                     Next
                 Next
